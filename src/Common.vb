@@ -58,6 +58,7 @@ Err_Handle:
     ''' <summary>
     ''' The inverse of Cint16: -1 gives &amp;HFFFF and -2 gives &amp;HFFFE.
     ''' </summary>
+    <Extension()>
     Public Function Cuint16(ByVal Data As Int16) As UShort
         If Data < 0 Then
             Return &H10000 + Data
@@ -553,6 +554,7 @@ Com_Exit:
     ''' <param name="inftxt"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function Info(ByVal inftxt As info_Text) As String
         ' InitValue(1) is 0 for Chinese; any other value selects the English table.
         If CType(InitValue(1), Double) = 0 Then
@@ -1203,7 +1205,26 @@ Com_Exit:
         Return 1
     End Function
 
+    ''' <summary>
+    ''' Checks the Options > Module item of the model ConType and unchecks the others; with ifClick
+    ''' the tree is also rebuilt for that model.
+    ''' </summary>
     Public Sub FreshMenuSelect(ByVal ConType As String, Optional ByVal ifClick As Boolean = False)
+        ClearFlgMenu(FrmMain.模块MToolStripMenuItem)
+        Select Case ConType
+            Case C_Type.HGM7110 : FrmMain.HGM7110MenuItem.Checked = True
+            Case C_Type.HGM7120 : FrmMain.HGM7120MenuItem.Checked = True
+            Case C_Type.HGM7210 : FrmMain.HGM7210MenuItem.Checked = True
+            Case C_Type.HGM7220 : FrmMain.HGM7220MenuItem.Checked = True
+            Case C_Type.HGM7110A : FrmMain.HGM7110AToolStripMenuItem2.Checked = True
+            Case C_Type.HGM7120A : FrmMain.HGM7120AToolStripMenuItem2.Checked = True
+            Case C_Type.HGM7110DC : FrmMain.HGM7110DCToolStripMenuItem2.Checked = True
+        End Select
+        If ifClick Then
+            InitValue(0) = ConType
+            FrmMain.TreeLanguage()
+            FrmMain.TreeView1.Nodes(0).Expand()
+        End If
     End Sub
     ''' <summary>
     ''' Recurses through DropDownItems, so every nested menu item is unchecked; the root is

@@ -504,7 +504,7 @@ Partial Public Class FrmMain
         End Try
     End Function
 
-    Private Sub HGM7110ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HGM7110ToolStripMenuItem2.Click, HGM7120ToolStripMenuItem2.Click
+    Private Sub HGM7110ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HGM7110ToolStripMenuItem2.Click, HGM7120ToolStripMenuItem2.Click, HGM7110MenuItem.Click, HGM7120MenuItem.Click
         Dim Menu As ToolStripMenuItem
         Dim str As String = ""
         If MsgBox(Info(ParaSet.info_Text.新建), MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Info(ParaSet.info_Text.警告)) = MsgBoxResult.Ok Then
@@ -530,7 +530,7 @@ Partial Public Class FrmMain
         End If
     End Sub
 
-    Private Sub HGM7220ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HGM7210ToolStripMenuItem.Click, HGM7220ToolStripMenuItem.Click
+    Private Sub HGM7220ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HGM7210ToolStripMenuItem.Click, HGM7220ToolStripMenuItem.Click, HGM7210MenuItem.Click, HGM7220MenuItem.Click
         Dim Menu As ToolStripMenuItem
         Dim str As String = ""
         If MsgBox(Info(ParaSet.info_Text.新建), MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Info(ParaSet.info_Text.警告)) = MsgBoxResult.Ok Then

@@ -4,7 +4,7 @@ Imports Microsoft.Office.Interop
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 
-    Private Sub HGM7110AToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HGM7110AToolStripMenuItem.Click
+    Private Sub HGM7110AToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HGM7110AToolStripMenuItem.Click, HGM7110AToolStripMenuItem2.Click
         ' Only OK resets the configuration; Cancel or closing the box leaves everything unchanged.
         Dim mKey As MsgBoxResult = MsgBox(Common.Info(ParaSet.info_Text.新建), MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel, Common.Info(ParaSet.info_Text.警告))
         If mKey = MsgBoxResult.Ok Then
@@ -32,8 +32,25 @@ Partial Public Class FrmMain
 
         End If
     End Sub
+    ''' <summary>File > New and the toolbar's New button: a new configuration of the current model.</summary>
+    Private Sub NewToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles NewToolStripMenuItem.Click, ToolStripSplitButton2.Click
+        Select Case Define.InitValue(0)
+            Case C_Type.HGM7110 : HGM7110ToolStripMenuItem1_Click(HGM7110ToolStripMenuItem2, e)
+            Case C_Type.HGM7120 : HGM7110ToolStripMenuItem1_Click(HGM7120ToolStripMenuItem2, e)
+            Case C_Type.HGM7210 : HGM7220ToolStripMenuItem1_Click(HGM7210ToolStripMenuItem, e)
+            Case C_Type.HGM7220 : HGM7220ToolStripMenuItem1_Click(HGM7220ToolStripMenuItem, e)
+            Case C_Type.HGM7110A : HGM7110AToolStripMenuItem_Click(sender, e)
+            Case C_Type.HGM7120A : HGM7120AToolStripMenuItem_Click(sender, e)
+            Case C_Type.HGM7110DC : HGM7110DCToolStripMenuItem1_Click(sender, e)
+        End Select
+    End Sub
+
+    Private Sub 系统工具TToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles 系统工具TToolStripMenuItem.Click
+        Frm_Translate.ShowDialog(Me)
+    End Sub
+
 #Region "7120"
-    Private Sub HGM7120AToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HGM7120AToolStripMenuItem.Click
+    Private Sub HGM7120AToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HGM7120AToolStripMenuItem.Click, HGM7120AToolStripMenuItem2.Click
         Dim mKey As MsgBoxResult = MsgBox(Common.Info(ParaSet.info_Text.新建), MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel, Common.Info(ParaSet.info_Text.警告))
         If mKey = MsgBoxResult.Ok Then
             Define.fr.Close()
@@ -55,7 +72,7 @@ Partial Public Class FrmMain
     End Sub
 #End Region
 #Region "7110dc"
-    Private Sub HGM7110DCToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HGM7110DCToolStripMenuItem.Click
+    Private Sub HGM7110DCToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HGM7110DCToolStripMenuItem.Click, HGM7110DCToolStripMenuItem2.Click
         Dim mKey As MsgBoxResult = MsgBox(Common.Info(ParaSet.info_Text.新建), MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel, Common.Info(ParaSet.info_Text.警告))
         If mKey = MsgBoxResult.Ok Then
             Define.fr.Close()
@@ -84,12 +101,8 @@ Partial Public Class FrmMain
         Define.fr.Enabled = False
         Define.fr.Enabled = True
 
-        Dim MyExcel As PrintExcel = New PrintExcel()
-        MyExcel.Fun_Name_init()
-        MyExcel.ArrData = Define.IndataConfig
-        MyExcel.ControlType = Define.DisplayName
-        MyExcel.Print(Nothing, Nothing)
-        MyExcel = Nothing
+        Initial_Value.Fun_Name_init()
+        printButton_Click()
 
     End Sub
 

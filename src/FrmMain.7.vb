@@ -442,6 +442,21 @@ Partial Public Class FrmMain
 
         End Try
     End Sub
+
+    ''' <summary>Draws the next page of streamToPrint, one line of printFont after another.</summary>
+    Private Sub pd_PrintPage(ByVal sender As Object, ByVal ev As PrintPageEventArgs)
+        Dim LineHeight As Single = printFont.GetHeight(ev.Graphics)
+        Dim Count As Integer = 0
+        Dim Line As String = streamToPrint.ReadLine()
+        While Line IsNot Nothing
+            ev.Graphics.DrawString(Line, printFont, Brushes.Black, ev.MarginBounds.Left, ev.MarginBounds.Top + Count * LineHeight)
+            Count += 1
+            If Count >= Int(ev.MarginBounds.Height / LineHeight) Then Exit While
+            Line = streamToPrint.ReadLine()
+        End While
+        PageNum += 1
+        ev.HasMorePages = streamToPrint.Peek() >= 0
+    End Sub
 #End Region
 
 End Class

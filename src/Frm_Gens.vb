@@ -1,0 +1,19 @@
+''' <summary>
+''' Generator page: Panel1 holds the options; Panel2 the voltage or frequency warning and shutdown
+''' limits, whose check boxes TreeViewEvents captions for the node chosen.
+''' </summary>
+Public Class Frm_Gens
+    Inherits Form
+    Friend WithEvents Panel1 As New Panel With {.Location = New Point(2, 0), .Size = New Size(420, 160)}
+    Friend WithEvents Panel2 As New Panel With {.Location = New Point(2, 0), .Size = New Size(420, 160), .Visible = False}
+    Friend WithEvents CheckBox3 As New CheckBox With {.Location = New Point(10, 10), .AutoSize = True}
+    Friend WithEvents CheckBox4 As New CheckBox With {.Location = New Point(10, 45), .AutoSize = True}
+    Friend WithEvents CheckBox7 As New CheckBox With {.Location = New Point(10, 80), .AutoSize = True}
+    Friend WithEvents CheckBox8 As New CheckBox With {.Location = New Point(10, 115), .AutoSize = True}
+
+    Public Sub New()
+        Name = "Frm_Gens"
+        Panel2.Controls.AddRange(New Control() {CheckBox3, CheckBox4, CheckBox7, CheckBox8})
+        Controls.AddRange(New Control() {Panel1, Panel2})
+    End Sub
+End Class
