@@ -247,7 +247,9 @@ Partial Public Class FrmMain
         fr.Text = TextStr
         Label1.Text = TextStr
         fr.AutoScroll = True
-        fr.AutoSize = True
+        ' A maximized child is sized by the MDI client; AutoSize on top of it resizes it without end
+        ' under Mono and the window never paints.
+        fr.AutoSize = False
         fr.AutoSizeMode = Windows.Forms.AutoSizeMode.GrowAndShrink
         ' A maximized child without a control box fills the MDI client area, so the user can only
         ' switch pages through the tree.

@@ -389,7 +389,9 @@ Partial Public Class FrmMain
                         Label1.Text = "数据校准"
                         Me.Text = DisplayName
                         fr.AutoScroll = True
-                        fr.AutoSize = True
+                        ' A maximized child is sized by the MDI client; AutoSize on top of it resizes it without end
+                        ' under Mono and the window never paints.
+                        fr.AutoSize = False
                         fr.AutoSizeMode = AutoSizeMode.GrowAndShrink
                         fr.MdiParent = Me
                         fr.ControlBox = False
@@ -440,7 +442,9 @@ Partial Public Class FrmMain
                         Label1.Text = "Data Adjust"
                         Me.Text = DisplayName
                         fr.AutoScroll = True
-                        fr.AutoSize = True
+                        ' A maximized child is sized by the MDI client; AutoSize on top of it resizes it without end
+                        ' under Mono and the window never paints.
+                        fr.AutoSize = False
                         fr.AutoSizeMode = AutoSizeMode.GrowAndShrink
                         fr.MdiParent = Me
                         fr.ControlBox = False

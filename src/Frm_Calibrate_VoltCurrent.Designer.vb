@@ -126,7 +126,7 @@ Partial Class Frm_Calibrate_VoltCurrent
         Me.Button43 = New Button
         Me.Timer1 = New Timer(Me.components)
         Me.SuspendLayout()
-        Me.Panel1.Dock = DockStyle.Fill
+        Me.Panel1.Size = New Size(1020, 560)
         Me.Panel1.Controls.Add(Me.FlowLayoutPanel1)
         Me.FlowLayoutPanel1.Dock = DockStyle.Fill
         Me.FlowLayoutPanel1.AutoScroll = True

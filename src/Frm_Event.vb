@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class Frm_Event
     Inherits Form
-    Friend WithEvents DataGridView1 As New DataGridView With {.Dock = DockStyle.Fill, .AllowUserToAddRows = False, .ReadOnly = True}
+    Friend WithEvents DataGridView1 As New DataGridView With {.Location = New Point(0, 40), .Size = New Size(640, 360), .AllowUserToAddRows = False, .ReadOnly = True}
     Friend WithEvents ReadButton As New Button With {.Size = New Size(120, 28), .Location = New Point(8, 6)}
     Friend WithEvents ClearButton As New Button With {.Size = New Size(120, 28), .Location = New Point(136, 6)}
 
@@ -19,10 +19,7 @@ Public Class Frm_Event
             DataGridView1.Columns(i).HeaderText = Headers(i)
             DataGridView1.Columns(i).Width = IIf(i = 3, 240, 120)
         Next
-        Dim Buttons As New Panel With {.Dock = DockStyle.Top, .Height = 40}
-        Buttons.Controls.AddRange(New Control() {ReadButton, ClearButton})
-        Controls.AddRange(New Control() {DataGridView1, Buttons})
-        Size = New Size(660, 400)
+        Controls.AddRange(New Control() {DataGridView1, ReadButton, ClearButton})
     End Sub
 
     ''' <summary>Fills the grid from EventLog: date, time, type and name of each record read.</summary>

@@ -12,7 +12,7 @@ Module ZiKu
         Using g As Graphics = Graphics.FromImage(Glyph)
             g.Clear(Color.White)
             g.TextRenderingHint = Drawing.Text.TextRenderingHint.SingleBitPerPixelGridFit
-            g.DrawString(ChrW(Code), GlyphFont, Brushes.Black, -2, 0)
+            g.DrawString(ChrW(Code), GlyphFont, Brushes.Black, -1, 0)
         End Using
         For Half As Integer = 0 To 1
             For Column As Integer = 0 To 11
