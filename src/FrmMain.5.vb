@@ -24,6 +24,9 @@ Partial Public Class FrmMain
         Dim FzNode As TreeNodeCollection
         Dim XdcNode As TreeNodeCollection
         Dim XtxNode As TreeNodeCollection
+        ' Under Mono, Nodes.Clear moves a selection node by node and raises AfterSelect while the tree
+        ' is half cleared; with no selection the rebuild raises nothing.
+        TreeView1.SelectedNode = Nothing
         If InitValue(1) = 0 Then
             '中文树目录
             TreeView1.Nodes.Clear()

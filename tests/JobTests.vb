@@ -1,0 +1,437 @@
+' One test for each job in JOBS.md, driven through the program's own menus, tree and pages against
+' the device stand-in that tests/run.sh starts (USB on loopback, serial on /dev/ttyUSB0).
+Imports System.IO
+
+<Collection("Program")>
+Public Class JobTests
+    ''' <summary>The main window connected over USB to an HGM7210 configuration, in English.</summary>
+    Private Shared Function Ready() As FrmMain
+        Dim F As FrmMain = MainWindow()
+        If F.ToolStripSplitButton1.Text <> "USB" Then F.ToolStripSplitButton1.SelectedItem = "USB"
+        If InitValue(1) <> 1 Then F.英文ToolStripMenuItem.PerformClick()
+        If InitValue(0) <> "HGM7210" Then Answer = DialogResult.OK : F.HGM7210MenuItem.PerformClick()
+        Assert.True(Pump(Function() Not ComData_Err And Not Com_Err And Not ComCmd.ReadUcode And Not ComCmd.RModeConfig))
+        Messages.Clear() : Answer = DialogResult.OK : OnDialog = Nothing
+        Return F
+    End Function
+
+    Private Shared Sub Choose(ByVal F As FrmMain, ByVal Text As String)
+        For Each Root As TreeNode In F.TreeView1.Nodes
+            For Each Node As TreeNode In Root.Nodes.Cast(Of TreeNode).Concat(Root.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)))
+                If Node.Text = Text Then F.TreeView1.SelectedNode = Node : Return
+            Next
+        Next
+        Throw New Exception("no tree node " & Text)
+    End Sub
+
+    Private Shared Function DeviceLog() As String
+        Using Reader As New StreamReader(New FileStream(Environ("HGM_DEVICE_LOG"), FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            Return Reader.ReadToEnd()
+        End Using
+    End Function
+
+    <Fact> Public Sub Start_OpensMaximizedWithTreePortsAndAnalogDisplay()
+        Run(Sub()
+                Dim F As FrmMain = MainWindow()
+                Assert.True(Pump(Function() F.WindowState = FormWindowState.Maximized, 5))
+                Assert.Equal(3, F.TreeView1.Nodes.Count)
+                Assert.Equal("USB", F.ToolStripSplitButton1.Items(0))
+                Assert.Equal("USB", F.端口UToolStripMenuItem.DropDownItems(0).Text)
+                Assert.Equal(254, F.ToolStripTextBox3.Items.Count)
+                Assert.True(StrWord.Length > 0, "fonts.h read")
+                Assert.IsType(Of Frm_面板)(fr)
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub Connect_OverUsbAndSerial_ShowsStateAlarmAndFault()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                Assert.Equal(Info(info_Text.已连接) & " - " & DisplayName, F.ToolStripStatusLabel2.Text)
+                Assert.True(F.ToolStripStatusLabel6.Visible)
+                Assert.Equal(Info(info_Text.警告报警), F.ToolStripStatusLabel6.Text)
+                F.ToolStripSplitButton1.SelectedItem = "/dev/ttyUSB0"
+                Assert.False(USB_Com)
+                RealTimeData(170) = 0
+                Assert.True(Pump(Function() RealTimeData(170) = 7200 And Not ComData_Err), "read over serial")
+                F.ToolStripSplitButton1.SelectedItem = "USB"
+                Environment.SetEnvironmentVariable("HGM_USB_PORT", "1")
+                GetType(FrmMain).Assembly.GetType("HGM7X00.USB_HID").GetField("Link", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
+                Dim Images As New HashSet(Of Object)
+                Pump(Function()
+                         Images.Add(F.ToolStripStatusLabel2.Tag)
+                         Return Images.Count = 2
+                     End Function, 5)
+                Assert.Equal(Info(info_Text.未连接), F.ToolStripStatusLabel2.Text)
+                Assert.Equal(2, Images.Count)
+                Environment.SetEnvironmentVariable("HGM_USB_PORT", "5031")
+                Assert.True(Pump(Function() Not ComData_Err))
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub PortAndAddress_RefreshListsPortsAndBadAddressesBecomeOne()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                F.ToolStripButton7.PerformClick()
+                Assert.Contains("/dev/ttyUSB0", F.ToolStripSplitButton1.Items.Cast(Of Object).Select(Function(i) i.ToString))
+                Assert.Equal(F.ToolStripSplitButton1.Items.Count, F.端口UToolStripMenuItem.DropDownItems.Count)
+                F.ToolStripTextBox3.Text = "12"
+                Assert.Equal(12, ModAddr)
+                F.ToolStripTextBox3.Text = "300"
+                Assert.Equal(1, ModAddr)
+                F.ToolStripTextBox3.Text = "abc"
+                Assert.Equal(1, ModAddr)
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub ReadConfiguration_LoadsValuesAndLabels()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                IndataConfig(40) = 10
+                F.ToolStripButton9.PerformClick()
+                Assert.True(Pump(Function() Messages.Contains(Info(info_Text.读取配置完成))))
+                Assert.Equal(118, IndataConfig(40))
+                Assert.Equal(1500, IndataConfig(41))
+                Assert.Equal("TEMP", Config_string.传感器1字符串)
+                Assert.Equal("油位", Config_string.开关量输入口1显示字符串)
+                Assert.False(F.ToolStripProgressBar1.Visible)
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub WriteConfiguration_WritesChangedRegistersAndNewLabelCharacters()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                F.ToolStripButton9.PerformClick()
+                Assert.True(Pump(Function() Messages.Contains(Info(info_Text.读取配置完成))))
+                Messages.Clear()
+                OperatePower = 1
+                IndataConfig(40) = 121
+                Config_string.传感器2字符串 = "燃油"
+                F.ToolStripButton8.PerformClick()
+                Assert.True(Pump(Function() Messages.Contains(Info(info_Text.模块配置写入完成)), 40))
+                Dim Log As String = DeviceLog()
+                Assert.Contains("register 1201 = 121", Log)
+                Assert.DoesNotContain("register 1202 =", Log)
+                Assert.Contains("flash write " & Hex(Chinese_Addr + &H1800), Log)
+                Assert.True(Pump(Function() LabelStrWord.Contains("燃")), "the module's table holds the new character")
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub NewConfiguration_EachModelResetsTreeAndChecksModel()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                Dim Items() As ToolStripMenuItem = {F.HGM7110ToolStripMenuItem2, F.HGM7120ToolStripMenuItem2, F.HGM7210ToolStripMenuItem, F.HGM7220ToolStripMenuItem,
+                    F.HGM7110AToolStripMenuItem, F.HGM7120AToolStripMenuItem, F.HGM7110DCToolStripMenuItem}
+                Dim Checks() As ToolStripMenuItem = {F.HGM7110MenuItem, F.HGM7120MenuItem, F.HGM7210MenuItem, F.HGM7220MenuItem,
+                    F.HGM7110AToolStripMenuItem2, F.HGM7120AToolStripMenuItem2, F.HGM7110DCToolStripMenuItem2}
+                For i As Integer = 0 To Items.Length - 1
+                    IndataConfig(40) = 11
+                    Items(i).PerformClick()
+                    Assert.Equal(Items(i).Text, InitValue(0))
+                    Assert.True(Checks(i).Checked, Items(i).Text)
+                    Assert.Equal(50, IndataConfig(40))
+                    Assert.Equal(fr.Text, F.TreeView1.Nodes(0).Nodes(0).Text)
+                Next
+                Assert.Equal(IIf(InitValue(1) = 0, "充电设置", "Charge Config"), F.TreeView1.Nodes(0).Nodes(F.TreeView1.Nodes(0).Nodes.Count - 1).Nodes(0).Text)
+                F.HGM7220MenuItem.PerformClick()
+                Assert.Equal("HGM7220", InitValue(0))
+                Assert.Equal("Mains", F.TreeView1.Nodes(0).Nodes(0).Text)
+                IndataConfig(40) = 11
+                F.ToolStripSplitButton2.PerformClick()
+                Assert.Equal(50, IndataConfig(40))
+                Answer = DialogResult.Cancel
+                IndataConfig(40) = 11
+                F.NewToolStripMenuItem.PerformClick()
+                Assert.Equal(11, IndataConfig(40))
+                Assert.Equal("HGM7220", InitValue(0))
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub SaveThenOpen_RoundTripsValuesAndLabels_AndRefusesOtherFiles()
+        Dim Saved As String = Path.Combine(Path.GetTempPath(), "hgm-test.hgm")
+        Dim Other As String = Path.Combine(Path.GetTempPath(), "other.hgm")
+        File.WriteAllText(Other, "File version=Ver3.0" & vbCrLf & "Controller Type=HGM9510" & vbCrLf & "x=1" & vbCrLf)
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                IndataConfig(40) = 77
+                Config_string.传感器1字符串 = "OIL"
+                F.ToolStripTextBox4.Text = Saved
+                F.SaveToolStripMenuItem.PerformClick()
+                Dim Lines() As String = File.ReadAllLines(Saved)
+                Assert.Equal("File version=Ver3.0", Lines(0))
+                Assert.Equal("Controller Type=" & DisplayName, Lines(1))
+                Assert.All(Lines.Skip(2), Sub(l) Assert.Matches("^[^=]+=", l))
+                Assert.Contains("=OIL", Lines(2 + 386))
+                IndataConfig(40) = 1 : Config_string.传感器1字符串 = ""
+                Dim Target As String = Saved
+                OnDialog = Sub(Dialog)
+                               Dim Name As ComboBox = Find(Of ComboBox)(Dialog, Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+                               Name.Text = Target
+                               Find(Of Button)(Dialog, Function(b) b.Text.Contains("Open")).PerformClick()
+                           End Sub
+                F.OpenToolStripMenuItem.PerformClick()
+                Assert.Equal(77, IndataConfig(40))
+                Assert.Equal("OIL", Config_string.传感器1字符串)
+                Target = Other
+                F.OpenToolStripButton.PerformClick()
+                Assert.Contains(Info(info_Text.文件类型错误), Messages)
+                Assert.Equal(77, IndataConfig(40))
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub Print_WritesTheTemporaryFileAndPrintsPages()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                F.打印PToolStripMenuItem.PerformClick()
+                Dim Lines() As String = File.ReadAllLines(Path.Combine(Application.StartupPath, "PrintConfigHGM7XXXTemp.hgm"))
+                Assert.Equal("Controller Type=HGM7210", Lines(0))
+                Assert.True(Lines.Length > 100)
+                Assert.DoesNotContain(Info(info_Text.打印发生错误), Messages)
+                Assert.True(GetType(FrmMain).GetField("PageNum", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F) > 1)
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub Language_SwitchesTextsAndIsKeptInInitIni()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                F.中文ToolStripMenuItem.PerformClick()
+                Assert.Equal("文件(&F)", F.FileMenu.Text)
+                Assert.Equal("新建配置", F.ToolStripSplitButton2.ToolTipText)
+                Assert.Equal("模块配置", F.TreeView1.Nodes(0).Text)
+                SaveConfig()
+                Assert.Equal("语言=0", File.ReadAllLines(Path.Combine(Application.StartupPath, "Init.ini"))(1))
+                F.英文ToolStripMenuItem.PerformClick()
+                Assert.Equal("&File", F.FileMenu.Text)
+                Assert.Equal("Edit Config", F.TreeView1.Nodes(0).Text)
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub Permission_PasswordSetsLevelAndChangeDialogStoresPasswords()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                OperatePW(0, 0) = "11" : OperatePW(0, 1) = "22" : OperatePW(1, 0) = "33"
+                OnDialog = Sub(Dialog)
+                               If TypeOf Dialog Is InPW Then
+                                   CType(Dialog, InPW).TextBox1.Text = OperatePW(0, 1)
+                                   CType(Dialog, InPW).OkButton.PerformClick()
+                               ElseIf TypeOf Dialog Is OperateSet Then
+                                   CType(Dialog, OperateSet).TextBox3.Text = "9876"
+                                   CType(Dialog, OperateSet).OkButton.PerformClick()
+                               End If
+                           End Sub
+                F.操作权限ToolStripMenuItem.PerformClick()
+                Assert.Equal(2, OperatePower)
+                Assert.Equal("9876", OperatePW(1, 0))
+                Assert.Contains("=9876", File.ReadAllText(Path.Combine(Application.StartupPath, "Init.ini")))
+                OnDialog = Sub(Dialog)
+                               CType(Dialog, InPW).TextBox1.Text = "wrong"
+                               CType(Dialog, InPW).OkButton.PerformClick()
+                           End Sub
+                F.操作权限ToolStripMenuItem.PerformClick()
+                Assert.Equal(0, OperatePower)
+                Assert.Contains(Info(info_Text.密码错误或无权操作), Messages)
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub EnginePage_ReadsAndWritesTheConfiguration()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                IndataConfig(40) = 118
+                Choose(F, "Engine Options")
+                Dim Page As Frm_Engine = fr
+                Assert.Equal(118D, Page.NumericUpDown1.Value)
+                Page.NumericUpDown1.Value = 130
+                Page.CheckBox10.Checked = True
+                Choose(F, "Engine Battery Voltage")
+                Assert.Equal(130, IndataConfig(40))
+                Assert.Equal(4, IndataConfig(73))
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub CombinedOutputs_ReadAndWriteTheirPair()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                Dim Content As Integer = 760 + Mod_ComProtocol.HGM7200_Config_Output.自定义组合输出配置内容3或输出1内容
+                IndataConfig(Content) = 31
+                Choose(F, "UserCombiOutput3-4")
+                Dim Page As Frm_Out_Relay_Com = fr
+                Assert.Equal(31, Page.ComboBox57.SelectedIndex)
+                Assert.Equal("031 Reserved", Page.ComboBox57.Text)
+                Page.ComboBox58.SelectedIndex = 46
+                Choose(F, "UserCombiOutput5-6")
+                Assert.Equal(46, IndataConfig(760 + Mod_ComProtocol.HGM7200_Config_Output.自定义组合输出配置内容3或输出2内容))
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub CurveEditor_DraggedPointIsKeptAfterOk()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                Choose(F, "Other")
+                CType(fr, Frm_Other).CurveButton.PerformClick()
+                Assert.False(F.Enabled)
+                Dim Editor As Frm_Current_Curve = Application.OpenForms.OfType(Of Frm_Current_Curve).Single()
+                Dim Chart As AxTeeChart.AxTChart = Editor.AxTChart1
+                Dim Series As TeeChart.ISeries = Chart.Series(0)
+                Dim Mouse = Sub(Name As String, X As Integer, Y As Integer) GetType(Control).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Chart, {New MouseEventArgs(MouseButtons.Left, 1, X, Y, 0)})
+                Dim Px As Integer = Chart.PlotArea.Left + (Series.ValueLists(0)(2) - Chart.Axis.Bottom.Minimum) / (Chart.Axis.Bottom.Maximum - Chart.Axis.Bottom.Minimum) * Chart.PlotArea.Width
+                Dim Py As Integer = Chart.PlotArea.Bottom - (Series.PointValue(2) - Chart.Axis.Left.Minimum) / (Chart.Axis.Left.Maximum - Chart.Axis.Left.Minimum) * Chart.PlotArea.Height
+                Mouse("OnMouseDown", Px, Py)
+                Mouse("OnMouseMove", Px, Py + 60)
+                Mouse("OnMouseUp", Px, Py + 60)
+                Dim Expected As Integer = Series.PointValue(2) * 10
+                Assert.True(Expected < 1000)
+                Editor.Button1.PerformClick()
+                Assert.True(F.Enabled)
+                Assert.Equal(Expected, IndataConfig(876 + 8 + 2))
+                Assert.Equal(300, IndataConfig(876 + 2))
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub SharedPages_GetTheirCaptionsAndOtherPagesOpen()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                F.HGM7220MenuItem.PerformClick()
+                Choose(F, "Mains Frequency")
+                Assert.Equal("Over Frequency", CType(fr, Frm_Mains).CheckBox3.Text)
+                Choose(F, "Gens Voltage")
+                Assert.Equal("Over Voltage Shutdown", CType(fr, Frm_Gens).CheckBox7.Text)
+                Choose(F, "Config Sensor 2")
+                Assert.Equal("Config Sensor 2", CType(fr, Frm_Sensor1).GroupBox1.Text)
+                Choose(F, "UserDefinedTime4")
+                Assert.Equal("4", CType(fr, Frm_Out_Delay_User).Label16.Text)
+                For Each Page As String In {"Timers", "Engine Battery Voltage", "Speed Settings", "Load", "Switch", "Module", "Scheduled", "Stop", "GSM",
+                                            "Digital Inputs", "Temperature Sensor", "Oil Pressure Sensor", "Fuel Level Sensor", "Relay Outputs", "Alternative 2"}
+                    Choose(F, Page)
+                    Assert.Equal(Page, fr.Text)
+                    Assert.True(fr.Visible, Page)
+                Next
+                Assert.Empty(Messages)
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub AnalogDisplay_ShowsScreenBytesAndLedsAndSendsPanelCommands()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                Choose(F, "Analog Display")
+                Dim Panel As Frm_面板 = fr
+                Assert.True(Pump(Function() LCD_Buffer(2) = Asc("H")))
+                Assert.Equal(Asc("M"), LCD_Buffer(4))
+                Assert.Equal(250, LCD_Buffer(13))
+                Assert.Equal(Color.Lime.ToArgb, Panel.LCD.BackColor.ToArgb)
+                Assert.True(Pump(Function() Panel.PictureBox2.Image IsNot Nothing AndAlso CType(Panel.PictureBox2.Image, Bitmap).GetPixel(1, 1).G = 255))
+                Assert.Equal(Color.FromArgb(&HC0, &HC0, &HC0).ToArgb, CType(Panel.PictureBox9.Image, Bitmap).GetPixel(1, 1).ToArgb)
+                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Panel.Label7, {EventArgs.Empty})
+                Assert.True(Pump(Function() DeviceLog().Contains("coil 1 = ON")))
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub EventLog_ReadsIntoTheGridAndClears()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                Choose(F, "Event Log And Module Info")
+                Dim Page As Frm_Event = fr
+                Page.ReadButton.PerformClick()
+                Assert.True(Pump(Function() Messages.Contains(Info(info_Text.读历史记录成功))))
+                Assert.Equal(3, Page.DataGridView1.Rows.Count)
+                Dim Newest As DataGridViewRow = Page.DataGridView1.Rows(0)
+                Assert.Equal({"2026-12-03", "10:00:45", Info(info_Text.跳闸停机报警), GetActionName(&HC1)}, Newest.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray)
+                Assert.Equal(GetActionName(&H13), Page.DataGridView1.Rows(1).Cells(3).Value)
+                OperatePower = 1
+                Page.ClearButton.PerformClick()
+                Assert.True(Pump(Function() Messages.Contains(Info(info_Text.清除历史记录成功))))
+                Assert.Equal(0, Page.DataGridView1.Rows.Count)
+                Assert.Contains("register 10000 = 0", DeviceLog())
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub StatusAndDataPages_TurnWritingOff()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                For Each Page As String In {"Generator Status", "Data Display"}
+                    Choose(F, Page)
+                    Assert.True(Pump(Function() Not F.ToolStripButton8.Enabled), Page)
+                    Assert.False(F.写入配置WToolStripMenuItem.Enabled)
+                Next
+                Choose(F, "Analog Display")
+                Assert.True(Pump(Function() F.ToolStripButton8.Enabled))
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub Calibration_DatePageAndHiddenDataAdjustWriteFactors()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                Choose(F, "Data/Time And Accumulation")
+                Assert.IsType(Of Frm_Calibrate_DateTime)(fr)
+                Dim Key = Sub(c As Char) GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F, {New KeyPressEventArgs(c)})
+                Key(ChrW(10)) : Key(ChrW(26))
+                Dim Page As Frm_Calibrate_VoltCurrent = fr
+                Assert.Equal("Data Adjust", F.TreeView1.Nodes(2).Nodes(1).Text)
+                Assert.True(Pump(Function() Page.Label2.Text = "220" And JZSJData(7) = 1000))
+                OperatePower = 1
+                Page.NumericUpDown1.Value = 230
+                Page.Button1.PerformClick()
+                Assert.Equal(CUInt(607), ComCmd.WriteJZData)
+                Assert.True(Pump(Function() ComCmd.WriteJZData = 0 And DeviceLog().Contains("register 607 = 1045")))
+                Page.NumericUpDown1.Value = 400
+                Page.Button1.PerformClick()
+                Assert.Contains(Info(info_Text.误差太大_不能写入), Messages)
+                Assert.Equal(CUInt(0), ComCmd.WriteJZData)
+                Key(ChrW(10)) : Key(ChrW(26))
+                Assert.Equal(1, F.TreeView1.Nodes(2).Nodes.Count)
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub Tools_WritesLanguageStringsAndNewCharacters()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                Dim Clicked As Boolean = False
+                OnDialog = Sub(Dialog)
+                               Dim Tool As Frm_Translate = Dialog
+                               If Not Clicked Then
+                                   Tool.TextBox1.Text = "Hello" & vbCrLf & "测量"
+                                   Tool.Button2.PerformClick()
+                                   Clicked = True
+                               ElseIf Tool.Button2.Enabled Then
+                                   Tool.Close()
+                               End If
+                           End Sub
+                F.系统工具TToolStripMenuItem.PerformClick()
+                Assert.Contains(Info(info_Text.模块配置写入完成), Messages)
+                Assert.Contains("flash write " & Hex(MainOtherString_Addr), DeviceLog())
+                Assert.StartsWith("48656C6C6F20", MenuString)
+                Assert.True(Pump(Function() OtherStrWord.Contains("测")))
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub Help_About_AndOnlineUpdate()
+        Dim Opened As String = Environ("HGM_OPENED_LOG")
+        File.WriteAllText(Opened, "")
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                F.ContentsToolStripMenuItem.PerformClick()
+                F.AboutToolStripMenuItem.PerformClick()
+                Assert.False(F.Enabled)
+                Dim About As Frm_About = Application.OpenForms.OfType(Of Frm_About).Single()
+                Assert.Contains(DisplayName & "  V1.0.0.0", About.Controls(0).Text)
+                About.Close()
+                Assert.True(F.Enabled)
+                F.在线更新ToolStripMenuItem.PerformClick()
+                Assert.Contains("Latest Version:V1.0.0.1", Messages.Single())
+                Pump(Function() File.ReadAllText(Opened).Contains(".rar"), 5)
+            End Sub)
+        Dim Log As String = File.ReadAllText(Opened)
+        Assert.Contains("Help_US.chm", Log)
+        Assert.Contains("http://www.genset-vendor.example/soft/shuomingshu/HGM7X00V1.0.0.1.rar", Log)
+    End Sub
+
+    <Fact> Public Sub Exit_AsksAndSavesInitIni()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                File.Delete(Path.Combine(Application.StartupPath, "Init.ini"))
+                Answer = DialogResult.Cancel
+                F.ExitToolStripMenuItem.PerformClick()
+                Assert.True(F.Visible)
+                Assert.Contains(Info(info_Text.退出), Messages)
+                Assert.Equal("Module=HGM7210", File.ReadAllLines(Path.Combine(Application.StartupPath, "Init.ini"))(0))
+            End Sub)
+    End Sub
+End Class
