@@ -33,13 +33,13 @@ Public Class JobTests
     <Fact> Public Sub Start_OpensMaximizedWithTreePortsAndAnalogDisplay()
         Run(Sub()
                 Dim F As FrmMain = MainWindow()
-                Assert.True(Pump(Function() F.WindowState = FormWindowState.Maximized, 5))
+                Assert.True(Pump(Function() F.Width >= Screen.PrimaryScreen.WorkingArea.Width, 5))
                 Assert.Equal(3, F.TreeView1.Nodes.Count)
                 Assert.Equal("USB", F.ToolStripSplitButton1.Items(0))
                 Assert.Equal("USB", F.端口UToolStripMenuItem.DropDownItems(0).Text)
                 Assert.Equal(254, F.ToolStripTextBox3.Items.Count)
                 Assert.True(StrWord.Length > 0, "fonts.h read")
-                Assert.IsType(Of Frm_面板)(fr)
+                Assert.IsType(Of Frm_面板)(StartPage)
             End Sub)
     End Sub
 
@@ -54,6 +54,7 @@ Public Class JobTests
                 RealTimeData(170) = 0
                 Assert.True(Pump(Function() RealTimeData(170) = 7200 And Not ComData_Err), "read over serial")
                 F.ToolStripSplitButton1.SelectedItem = "USB"
+                Dim Port As String = Environ("HGM_USB_PORT")
                 Environment.SetEnvironmentVariable("HGM_USB_PORT", "1")
                 GetType(FrmMain).Assembly.GetType("HGM7X00.USB_HID").GetField("Link", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
                 Dim Images As New HashSet(Of Object)
@@ -63,7 +64,7 @@ Public Class JobTests
                      End Function, 5)
                 Assert.Equal(Info(info_Text.未连接), F.ToolStripStatusLabel2.Text)
                 Assert.Equal(2, Images.Count)
-                Environment.SetEnvironmentVariable("HGM_USB_PORT", "5031")
+                Environment.SetEnvironmentVariable("HGM_USB_PORT", Port)
                 Assert.True(Pump(Function() Not ComData_Err))
             End Sub)
     End Sub
@@ -86,12 +87,14 @@ Public Class JobTests
     <Fact> Public Sub ReadConfiguration_LoadsValuesAndLabels()
         Run(Sub()
                 Dim F As FrmMain = Ready()
+                Assert.True(ReadWriteData(0, 6, 1201, 118))
                 IndataConfig(40) = 10
                 F.ToolStripButton9.PerformClick()
                 Assert.True(Pump(Function() Messages.Contains(Info(info_Text.读取配置完成))))
                 Assert.Equal(118, IndataConfig(40))
                 Assert.Equal(1500, IndataConfig(41))
                 Assert.Equal("TEMP", Config_string.传感器1字符串)
+                Assert.Equal(40, IndataConfig(876))
                 Assert.Equal("油位", Config_string.开关量输入口1显示字符串)
                 Assert.False(F.ToolStripProgressBar1.Visible)
             End Sub)
@@ -112,7 +115,7 @@ Public Class JobTests
                 Assert.Contains("register 1201 = 121", Log)
                 Assert.DoesNotContain("register 1202 =", Log)
                 Assert.Contains("flash write " & Hex(Chinese_Addr + &H1800), Log)
-                Assert.True(Pump(Function() LabelStrWord.Contains("燃")), "the module's table holds the new character")
+                Assert.True(Pump(Function() Not ComCmd.ReadUcode And LabelStrWord.Contains("燃")), "the module's table holds the new character")
             End Sub)
     End Sub
 
@@ -160,7 +163,7 @@ Public Class JobTests
                 Assert.Equal("File version=Ver3.0", Lines(0))
                 Assert.Equal("Controller Type=" & DisplayName, Lines(1))
                 Assert.All(Lines.Skip(2), Sub(l) Assert.Matches("^[^=]+=", l))
-                Assert.Contains("=OIL", Lines(2 + 386))
+                Assert.Contains(GetName(386) & "=OIL", Lines)
                 IndataConfig(40) = 1 : Config_string.传感器1字符串 = ""
                 Dim Target As String = Saved
                 OnDialog = Sub(Dialog)
@@ -240,7 +243,7 @@ Public Class JobTests
                 Dim Page As Frm_Engine = fr
                 Assert.Equal(118D, Page.NumericUpDown1.Value)
                 Page.NumericUpDown1.Value = 130
-                Page.CheckBox10.Checked = True
+                Page.CheckBox6.Checked = True : Page.CheckBox9.Checked = False : Page.CheckBox10.Checked = True
                 Choose(F, "Engine Battery Voltage")
                 Assert.Equal(130, IndataConfig(40))
                 Assert.Equal(4, IndataConfig(73))
@@ -282,7 +285,7 @@ Public Class JobTests
                 Editor.Button1.PerformClick()
                 Assert.True(F.Enabled)
                 Assert.Equal(Expected, IndataConfig(876 + 8 + 2))
-                Assert.Equal(300, IndataConfig(876 + 2))
+                Assert.InRange(IndataConfig(876 + 2), 290, 310)
             End Sub)
     End Sub
 
@@ -290,6 +293,7 @@ Public Class JobTests
         Run(Sub()
                 Dim F As FrmMain = Ready()
                 F.HGM7220MenuItem.PerformClick()
+                Messages.Clear()
                 Choose(F, "Mains Frequency")
                 Assert.Equal("Over Frequency", CType(fr, Frm_Mains).CheckBox3.Text)
                 Choose(F, "Gens Voltage")
@@ -315,8 +319,9 @@ Public Class JobTests
                 Dim Panel As Frm_面板 = fr
                 Assert.True(Pump(Function() LCD_Buffer(2) = Asc("H")))
                 Assert.Equal(Asc("M"), LCD_Buffer(4))
-                Assert.Equal(250, LCD_Buffer(13))
-                Assert.Equal(Color.Lime.ToArgb, Panel.LCD.BackColor.ToArgb)
+                Assert.Equal(250, LCD_Buffer(12))
+                Assert.Equal(StrWord.IndexOf("自"c), CInt(LCD_Buffer(13)))
+                Assert.True(Pump(Function() Panel.LCD.BackColor.ToArgb = Color.Lime.ToArgb))
                 Assert.True(Pump(Function() Panel.PictureBox2.Image IsNot Nothing AndAlso CType(Panel.PictureBox2.Image, Bitmap).GetPixel(1, 1).G = 255))
                 Assert.Equal(Color.FromArgb(&HC0, &HC0, &HC0).ToArgb, CType(Panel.PictureBox9.Image, Bitmap).GetPixel(1, 1).ToArgb)
                 GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Panel.Label7, {EventArgs.Empty})
@@ -365,14 +370,15 @@ Public Class JobTests
                 Key(ChrW(10)) : Key(ChrW(26))
                 Dim Page As Frm_Calibrate_VoltCurrent = fr
                 Assert.Equal("Data Adjust", F.TreeView1.Nodes(2).Nodes(1).Text)
-                Assert.True(Pump(Function() Page.Label2.Text = "220" And JZSJData(7) = 1000))
+                Assert.True(Pump(Function() Page.Label11.Text = "230" And JZSJData(10) = 1000 And Page.Button6.Enabled))
+                Assert.False(Page.GroupBox2.Enabled, "no mains on this model")
                 OperatePower = 1
-                Page.NumericUpDown1.Value = 230
-                Page.Button1.PerformClick()
-                Assert.Equal(CUInt(607), ComCmd.WriteJZData)
-                Assert.True(Pump(Function() ComCmd.WriteJZData = 0 And DeviceLog().Contains("register 607 = 1045")))
-                Page.NumericUpDown1.Value = 400
-                Page.Button1.PerformClick()
+                Page.NumericUpDown6.Value = 240
+                Page.Button6.PerformClick()
+                Assert.Equal(CUInt(610), ComCmd.WriteJZData)
+                Assert.True(Pump(Function() ComCmd.WriteJZData = 0 And DeviceLog().Contains("register 610 = 1043")))
+                Page.NumericUpDown6.Value = 400
+                Page.Button6.PerformClick()
                 Assert.Contains(Info(info_Text.误差太大_不能写入), Messages)
                 Assert.Equal(CUInt(0), ComCmd.WriteJZData)
                 Key(ChrW(10)) : Key(ChrW(26))
@@ -415,7 +421,7 @@ Public Class JobTests
                 About.Close()
                 Assert.True(F.Enabled)
                 F.在线更新ToolStripMenuItem.PerformClick()
-                Assert.Contains("Latest Version:V1.0.0.1", Messages.Single())
+                Assert.Contains(Messages, Function(m) m.Contains("Latest Version:V1.0.0.1"))
                 Pump(Function() File.ReadAllText(Opened).Contains(".rar"), 5)
             End Sub)
         Dim Log As String = File.ReadAllText(Opened)

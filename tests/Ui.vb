@@ -12,6 +12,7 @@ Public Module Ui
     Public Answer As DialogResult = DialogResult.OK
     ''' <summary>Called for each other modal window open, to fill it in and close it.</summary>
     Public OnDialog As System.Action(Of Form)
+    Private InDialog As Boolean
 
     Private Function StartWorker() As Thread
         Dim T As New Thread(Sub()
@@ -31,8 +32,17 @@ Public Module Ui
             If Box.GetType().Name = "MessageBoxForm" AndAlso Box.Visible Then
                 Messages.Add(Box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Box))
                 Box.DialogResult = Answer
-            ElseIf Box.Modal AndAlso OnDialog IsNot Nothing Then
-                OnDialog(Box)
+            ElseIf Box.Modal AndAlso OnDialog IsNot Nothing AndAlso Not InDialog Then
+                ' Run from the message loop, not inside this Tick, so that message boxes the
+                ' dialog raises are answered too.
+                InDialog = True
+                Box.BeginInvoke(Sub()
+                                    Try
+                                        OnDialog(Box)
+                                    Finally
+                                        InDialog = False
+                                    End Try
+                                End Sub)
             End If
         Next
     End Sub
@@ -77,10 +87,14 @@ Public Module Ui
     End Function
 
     ''' <summary>The program's main window, started once as the program starts it.</summary>
+    ''' <summary>The page the program opened at start.</summary>
+    Public StartPage As Form
+
     Public Function MainWindow() As FrmMain
         Dim Form As FrmMain = HGM7X00.My.MyProject.Forms.FrmMain
         If Not Form.Visible Then
             Form.Show()
+            StartPage = fr
             Pump(Function() Not ComData_Err And Not Com_Err And RealTimeData(170) <> 0, 30)
         End If
         Return Form

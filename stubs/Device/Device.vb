@@ -74,7 +74,7 @@ Module Device
         If At >= UcodeTable And At < UcodeTable + 4000 Then
             Dim Number As Integer = UcodeTable + (At - UcodeTable) \ 2
             If (At - UcodeTable) Mod 2 = 0 Then
-                Registers(Number) = CUShort((Value << 8) Or (Register(Number) And &HFF))
+                Registers(Number) = CUShort((CInt(Value) << 8) Or (Register(Number) And &HFF))
             Else
                 Registers(Number) = CUShort((Register(Number) And &HFF00) Or Value)
             End If
@@ -142,7 +142,7 @@ Module Device
 
     ''' <summary>The serial line: frames are cut from the byte stream by their function's length.</summary>
     Sub Serial(ByVal Pty As String)
-        Using Line As New FileStream(Pty, FileMode.Open, FileAccess.ReadWrite)
+        Using Line As New FileStream(Pty, FileMode.Open, FileAccess.Read, FileShare.ReadWrite), Output As New FileStream(Pty, FileMode.Open, FileAccess.Write, FileShare.ReadWrite)
             Dim Pending As New List(Of Byte)
             Dim Buffer(511) As Byte
             Do
@@ -154,7 +154,7 @@ Module Device
                     If Length <= 0 OrElse Pending.Count < Length Then Exit Do
                     Dim Reply() As Byte = Answer(Pending.GetRange(0, Length).ToArray, False)
                     Pending.RemoveRange(0, Length)
-                    If Reply IsNot Nothing Then Line.Write(Reply, 0, Reply.Length) : Line.Flush()
+                    If Reply IsNot Nothing Then Output.Write(Reply, 0, Reply.Length) : Output.Flush()
                 Loop
             Loop
         End Using
