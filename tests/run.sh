@@ -15,7 +15,7 @@ if [ -z "${DISPLAY:-}" ]; then
   openbox > /dev/null 2>&1 & pids+=($!)
 fi
 export HGM_USB_PORT=5031 MONO_IOMAP=all HGM_DEVICE_LOG=/tmp/hgm-test-device.log HGM_OPENED_LOG=/tmp/hgm-opened.log
-export MONO_HELP_VIEWER=$root/stubs/bin/explorer.exe PATH=$root/stubs/bin:$PATH
+export MONO_HELP_VIEWER=$root/stubs/path/explorer.exe PATH=$root/stubs/path:$PATH
 socat pty,raw,echo=0,link=/dev/ttyUSB0 pty,raw,echo=0,link=/tmp/hgm-test-device & pids+=($!)
 python3 -m http.server 80 --bind 127.0.0.1 --directory stubs/update > /dev/null 2>&1 & pids+=($!)
 sleep 1
