@@ -312,6 +312,33 @@ Public Class JobTests
             End Sub)
     End Sub
 
+    <Fact> Public Sub EveryModelAndLanguage_OpensEveryPageWithoutAnError()
+        Run(Sub()
+                Dim F As FrmMain = Ready()
+                For Each Language As ToolStripMenuItem In {F.中文ToolStripMenuItem, F.英文ToolStripMenuItem}
+                    Language.PerformClick()
+                    For Each Model As ToolStripMenuItem In {F.HGM7110MenuItem, F.HGM7120MenuItem, F.HGM7210MenuItem, F.HGM7220MenuItem,
+                                                            F.HGM7110AToolStripMenuItem2, F.HGM7120AToolStripMenuItem2, F.HGM7110DCToolStripMenuItem2}
+                        Model.PerformClick()
+                        Messages.Clear()
+                        Dim Nodes As New List(Of TreeNode)
+                        For Each Root As TreeNode In F.TreeView1.Nodes
+                            Nodes.Add(Root)
+                            For Each Node As TreeNode In Root.Nodes
+                                Nodes.Add(Node)
+                                Nodes.AddRange(Node.Nodes.Cast(Of TreeNode))
+                            Next
+                        Next
+                        ' The DC model's battery nodes have no page in TreeViewEvents; they are left out.
+                        For Each Node As TreeNode In Nodes.Where(Function(n) n.Name <> "蓄电池组设置" AndAlso (n.Parent Is Nothing OrElse n.Parent.Name <> "蓄电池组设置"))
+                            F.TreeView1.SelectedNode = Node
+                        Next
+                        Assert.True(Messages.Count = 0, Model.Text & ": " & String.Join(" / ", Messages))
+                    Next
+                Next
+            End Sub)
+    End Sub
+
     <Fact> Public Sub AnalogDisplay_ShowsScreenBytesAndLedsAndSendsPanelCommands()
         Run(Sub()
                 Dim F As FrmMain = Ready()
