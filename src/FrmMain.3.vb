@@ -234,6 +234,7 @@ Partial Public Class FrmMain
                 fr = Frm_Config
 
             Case "蓄电池组设置", "充电设置", "Acc. Config", "Charge Config", "充电电压及电流设置", "Voltage and Current", "1#电池组", "电池组B", "Acc. 1#", "控制设置", "Control Config", "蓄电池组数据", "Acc. Data"
+                Exit Sub
 
             Case "其他设置", "Other"
                 fr = Frm_Other

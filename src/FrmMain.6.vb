@@ -46,7 +46,7 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub 系统工具TToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles 系统工具TToolStripMenuItem.Click
-        Frm_Translate.ShowDialog(Me)
+        Frm_Translate.Show(Me)
     End Sub
 
 #Region "7120"

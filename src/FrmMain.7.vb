@@ -40,8 +40,6 @@ Partial Public Class FrmMain
             Define.fr.Enabled = False
             Define.fr.Enabled = True
 
-            ' The same InitValue(1) test decides the read-back encoding further down, so both
-            ' checks must keep using the same code.
             If Define.InitValue(1) = 0 Then '简体
                 Print(filenum, "控制器型号=" & Define.InitValue(0) & vbCrLf)
                 For i = 0 To 757
@@ -74,7 +72,7 @@ Partial Public Class FrmMain
                             jj = i - 10 - 125
                         ElseIf i >= 490 And i <= 510 Then
                             jj = i - 161
-                        ElseIf 537 And i <= 553 Then
+                        ElseIf i >= 537 And i <= 553 Then
                             jj = i - 189
                         End If
 
@@ -412,11 +410,10 @@ Partial Public Class FrmMain
         End Try
 
         Try
-            ' Chinese text is read back as GB2312. The English file uses StreamReader's default
-            ' UTF-8 decoding.
+            ' Mono's Print writes the file in UTF-8, so both languages read it back in UTF-8.
             If Define.InitValue(1) = 0 Then
                 streamToPrint = New _
-                  StreamReader(Application.StartupPath & "\PrintConfigHGM7XXXTemp.hgm", System.Text.Encoding.GetEncoding("GB2312"))
+                  StreamReader(Application.StartupPath & "\PrintConfigHGM7XXXTemp.hgm", System.Text.Encoding.UTF8)
             Else
                 streamToPrint = New _
                   StreamReader(Application.StartupPath & "\PrintConfigHGM7XXXTemp.hgm")
@@ -446,10 +443,13 @@ Partial Public Class FrmMain
     ''' <summary>Draws the next page of streamToPrint, one line of printFont after another.</summary>
     Private Sub pd_PrintPage(ByVal sender As Object, ByVal ev As PrintPageEventArgs)
         Dim LineHeight As Single = printFont.GetHeight(ev.Graphics)
+        ' Mono's printer Graphics draws in points (1/72 in) whatever its PageUnit, while MarginBounds
+        ' and LineHeight are in hundredths of an inch.
+        Dim Unit As Single = IIf(Type.GetType("Mono.Runtime") Is Nothing, 1, 72 / 100)
         Dim Count As Integer = 0
         Dim Line As String = streamToPrint.ReadLine()
         While Line IsNot Nothing
-            ev.Graphics.DrawString(Line, printFont, Brushes.Black, ev.MarginBounds.Left, ev.MarginBounds.Top + Count * LineHeight)
+            ev.Graphics.DrawString(Line, printFont, Brushes.Black, ev.MarginBounds.Left * Unit, (ev.MarginBounds.Top + Count * LineHeight) * Unit)
             Count += 1
             If Count >= Int(ev.MarginBounds.Height / LineHeight) Then Exit While
             Line = streamToPrint.ReadLine()

@@ -342,7 +342,7 @@ Partial Class Frm_Calibrate_VoltCurrent
         Me.Label29.BorderStyle = BorderStyle.Fixed3D
         Me.GroupBox6.Controls.Add(Me.NumericUpDown15)
         Me.NumericUpDown15.SetBounds(125, 22, 90, 22)
-        Me.NumericUpDown15.Minimum = -50
+        Me.NumericUpDown15.Minimum = 0
         Me.NumericUpDown15.Maximum = 1000
         Me.NumericUpDown15.DecimalPlaces = 1
         Me.GroupBox6.Controls.Add(Me.Button15)
@@ -356,7 +356,7 @@ Partial Class Frm_Calibrate_VoltCurrent
         Me.Label37.BorderStyle = BorderStyle.Fixed3D
         Me.GroupBox6.Controls.Add(Me.NumericUpDown19)
         Me.NumericUpDown19.SetBounds(125, 50, 90, 22)
-        Me.NumericUpDown19.Minimum = -50
+        Me.NumericUpDown19.Minimum = 0
         Me.NumericUpDown19.Maximum = 1000
         Me.NumericUpDown19.DecimalPlaces = 1
         Me.GroupBox6.Controls.Add(Me.Button19)
@@ -379,7 +379,7 @@ Partial Class Frm_Calibrate_VoltCurrent
         Me.Label47.BorderStyle = BorderStyle.Fixed3D
         Me.GroupBox7.Controls.Add(Me.NumericUpDown20)
         Me.NumericUpDown20.SetBounds(125, 22, 90, 22)
-        Me.NumericUpDown20.Minimum = -50
+        Me.NumericUpDown20.Minimum = 0
         Me.NumericUpDown20.Maximum = 1000
         Me.NumericUpDown20.DecimalPlaces = 1
         Me.GroupBox7.Controls.Add(Me.Button26)
@@ -393,7 +393,7 @@ Partial Class Frm_Calibrate_VoltCurrent
         Me.Label21.BorderStyle = BorderStyle.Fixed3D
         Me.GroupBox7.Controls.Add(Me.NumericUpDown11)
         Me.NumericUpDown11.SetBounds(125, 50, 90, 22)
-        Me.NumericUpDown11.Minimum = -50
+        Me.NumericUpDown11.Minimum = 0
         Me.NumericUpDown11.Maximum = 1000
         Me.NumericUpDown11.DecimalPlaces = 1
         Me.GroupBox7.Controls.Add(Me.Button11)
@@ -407,7 +407,7 @@ Partial Class Frm_Calibrate_VoltCurrent
         Me.Label19.BorderStyle = BorderStyle.Fixed3D
         Me.GroupBox7.Controls.Add(Me.NumericUpDown10)
         Me.NumericUpDown10.SetBounds(125, 78, 90, 22)
-        Me.NumericUpDown10.Minimum = -50
+        Me.NumericUpDown10.Minimum = 0
         Me.NumericUpDown10.Maximum = 1000
         Me.NumericUpDown10.DecimalPlaces = 1
         Me.GroupBox7.Controls.Add(Me.Button10)
@@ -421,7 +421,7 @@ Partial Class Frm_Calibrate_VoltCurrent
         Me.Label65.BorderStyle = BorderStyle.Fixed3D
         Me.GroupBox7.Controls.Add(Me.NumericUpDown13)
         Me.NumericUpDown13.SetBounds(125, 106, 90, 22)
-        Me.NumericUpDown13.Minimum = -50
+        Me.NumericUpDown13.Minimum = 0
         Me.NumericUpDown13.Maximum = 1000
         Me.NumericUpDown13.DecimalPlaces = 1
         Me.GroupBox7.Controls.Add(Me.Button44)
@@ -435,7 +435,7 @@ Partial Class Frm_Calibrate_VoltCurrent
         Me.Label68.BorderStyle = BorderStyle.Fixed3D
         Me.GroupBox7.Controls.Add(Me.NumericUpDown14)
         Me.NumericUpDown14.SetBounds(125, 134, 90, 22)
-        Me.NumericUpDown14.Minimum = -50
+        Me.NumericUpDown14.Minimum = 0
         Me.NumericUpDown14.Maximum = 1000
         Me.NumericUpDown14.DecimalPlaces = 1
         Me.GroupBox7.Controls.Add(Me.Button45)
@@ -458,7 +458,7 @@ Partial Class Frm_Calibrate_VoltCurrent
         Me.Label90.BorderStyle = BorderStyle.Fixed3D
         Me.GroupBox9.Controls.Add(Me.NumericUpDown24)
         Me.NumericUpDown24.SetBounds(125, 22, 90, 22)
-        Me.NumericUpDown24.Minimum = -50
+        Me.NumericUpDown24.Minimum = 0
         Me.NumericUpDown24.Maximum = 1000
         Me.NumericUpDown24.DecimalPlaces = 1
         Me.GroupBox9.Controls.Add(Me.Button49)
@@ -472,7 +472,7 @@ Partial Class Frm_Calibrate_VoltCurrent
         Me.Label91.BorderStyle = BorderStyle.Fixed3D
         Me.GroupBox9.Controls.Add(Me.NumericUpDown25)
         Me.NumericUpDown25.SetBounds(125, 50, 90, 22)
-        Me.NumericUpDown25.Minimum = -50
+        Me.NumericUpDown25.Minimum = 0
         Me.NumericUpDown25.Maximum = 1000
         Me.NumericUpDown25.DecimalPlaces = 1
         Me.GroupBox9.Controls.Add(Me.Button50)
@@ -486,7 +486,7 @@ Partial Class Frm_Calibrate_VoltCurrent
         Me.Label92.BorderStyle = BorderStyle.Fixed3D
         Me.GroupBox9.Controls.Add(Me.NumericUpDown26)
         Me.NumericUpDown26.SetBounds(125, 78, 90, 22)
-        Me.NumericUpDown26.Minimum = -50
+        Me.NumericUpDown26.Minimum = 0
         Me.NumericUpDown26.Maximum = 1000
         Me.NumericUpDown26.DecimalPlaces = 1
         Me.GroupBox9.Controls.Add(Me.Button51)

@@ -302,8 +302,8 @@ Module HGM7200MainF
                 End If
                 If k >= &H161 And k < &H244 Then C_Addr = 2000 + k - &H161 '小排序
                 If k >= &H244 And k < &H2AD Then C_Addr = 2500 + k - &H244
-                ' Indexes strictly between &H2AD and &H2F8 are never sent.
-                If k < &H2F8 And k > &H2AD Then Continue For
+                ' Indexes from &H2AD up to &H2F8 are never sent.
+                If k < &H2F8 And k >= &H2AD Then Continue For
                 If k >= &H2F8 And k < &H34E Then C_Addr = 3000 + k - &H2F8
                 If k >= &H34E And k < &H358 Then C_Addr = 4000 + k - &H34E
                 If k >= &H358 And k < &H362 Then C_Addr = 4100 + k - &H358

@@ -23,6 +23,13 @@ Public Class InPW
         ClientSize = New Size(250, 110)
     End Sub
 
+    ''' <summary>Each opening starts with an empty password box that has the focus, also after a cancelled one.</summary>
+    Private Sub InPW_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.VisibleChanged
+        If Not Visible Then Exit Sub
+        TextBox1.Text = ""
+        ActiveControl = TextBox1
+    End Sub
+
     Private Sub OkButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OkButton.Click
         Select Case TextBox1.Text
             Case OperatePW(0, 0) : OperatePower = 1

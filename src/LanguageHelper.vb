@@ -24,7 +24,8 @@ Public Class LanguageHelper
 
     Private Shared Sub ApplyItems(ByVal Resources As ComponentResourceManager, ByVal Items As ToolStripItemCollection)
         For Each Item As ToolStripItem In Items
-            ApplyText(Resources, Item, Item.Name)
+            ' A hosted box holds what the user entered (the module address), not a text of the language.
+            If Not TypeOf Item Is ToolStripControlHost Then ApplyText(Resources, Item, Item.Name)
             ApplyTip(Resources, Item)
             If TypeOf Item Is ToolStripDropDownItem Then ApplyItems(Resources, CType(Item, ToolStripDropDownItem).DropDownItems)
         Next

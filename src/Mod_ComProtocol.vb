@@ -18,8 +18,8 @@ Module Mod_ComProtocol
     Public Const Chinese_Addr As UInteger = &H20000
     Public Const Other_Addr As UInteger = &H30000
     Public Const MainOtherString_Addr As UInteger = &H40000
-    ''' <summary>Flash blocks of &amp;H800 written per string chunk.</summary>
-    Public Const StringNum As Integer = 1
+    ''' <summary>A string chunk is StringNum * &amp;H800 hex characters: one &amp;H800-byte flash block.</summary>
+    Public Const StringNum As Integer = 2
 
     ''' <summary>Indexes into InitValue.</summary>
     Enum enum_initvalue

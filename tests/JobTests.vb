@@ -38,6 +38,7 @@ Public Class JobTests
                 Assert.Equal("USB", F.ToolStripSplitButton1.Items(0))
                 Assert.Equal("USB", F.端口UToolStripMenuItem.DropDownItems(0).Text)
                 Assert.Equal(254, F.ToolStripTextBox3.Items.Count)
+                Assert.Equal(1, ModAddr)
                 Assert.True(StrWord.Length > 0, "fonts.h read")
                 Assert.IsType(Of Frm_面板)(StartPage)
             End Sub)
@@ -76,6 +77,8 @@ Public Class JobTests
                 Assert.Contains("/dev/ttyUSB0", F.ToolStripSplitButton1.Items.Cast(Of Object).Select(Function(i) i.ToString))
                 Assert.Equal(F.ToolStripSplitButton1.Items.Count, F.端口UToolStripMenuItem.DropDownItems.Count)
                 F.ToolStripTextBox3.Text = "12"
+                F.中文ToolStripMenuItem.PerformClick()
+                F.英文ToolStripMenuItem.PerformClick()
                 Assert.Equal(12, ModAddr)
                 F.ToolStripTextBox3.Text = "300"
                 Assert.Equal(1, ModAddr)
@@ -108,12 +111,15 @@ Public Class JobTests
                 Messages.Clear()
                 OperatePower = 1
                 IndataConfig(40) = 121
+                IndataConfig(685) = 22
                 Config_string.传感器2字符串 = "燃油"
+                Dim Before As Integer = DeviceLog().Length
                 F.ToolStripButton8.PerformClick()
                 Assert.True(Pump(Function() Messages.Contains(Info(info_Text.模块配置写入完成)), 40))
                 Dim Log As String = DeviceLog()
                 Assert.Contains("register 1201 = 121", Log)
                 Assert.DoesNotContain("register 1202 =", Log)
+                Assert.DoesNotMatch("= 22\s", Log.Substring(Before))
                 Assert.Contains("flash write " & Hex(Chinese_Addr + &H1800), Log)
                 Assert.True(Pump(Function() Not ComCmd.ReadUcode And LabelStrWord.Contains("燃")), "the module's table holds the new character")
             End Sub)
@@ -181,15 +187,47 @@ Public Class JobTests
             End Sub)
     End Sub
 
-    <Fact> Public Sub Print_WritesTheTemporaryFileAndPrintsPages()
+    ''' <summary>The lines of the first PDF that the CUPS PDF printer writes to ~/PDF after Before was listed.</summary>
+    Private Shared Function PrintedLines(ByVal Before() As String) As String()
+        Dim Printed As String = "", Size As Long = -1, Since As Date = Now
+        Pump(Function()
+                 Dim Pdf As String = Directory.GetFiles(PdfFolder, "*.pdf").Except(Before).FirstOrDefault()
+                 If Pdf Is Nothing Then Return False
+                 ' cups-pdf writes the file in place: it is read once its size has held for a second.
+                 If New FileInfo(Pdf).Length <> Size Then Size = New FileInfo(Pdf).Length : Since = Now : Return False
+                 If Now < Since.AddSeconds(1) Then Return False
+                 Dim Reader As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & Pdf & """ -") With {
+                     .UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = System.Text.Encoding.UTF8})
+                 Printed = Reader.StandardOutput.ReadToEnd() : Reader.WaitForExit()
+                 Return True
+             End Function, 60)
+        Return Printed.Split(vbLf).Select(Function(l) Normal(l)).ToArray
+    End Function
+
+    ''' <summary>A line as text extraction gives it back: ligatures split, runs of spaces as one.</summary>
+    Private Shared Function Normal(ByVal Line As String) As String
+        Return System.Text.RegularExpressions.Regex.Replace(Line.Replace(ChrW(&HFB01), "fi").Replace(ChrW(&HFB02), "fl"), "\s+", " ").Trim()
+    End Function
+
+    Private Shared ReadOnly PdfFolder As String = Path.Combine(Environ("HOME"), "PDF")
+
+    <Fact> Public Sub Print_PutsEveryLineOfTheTemporaryFileOnPaperInBothLanguages()
         Run(Sub()
                 Dim F As FrmMain = Ready()
-                F.打印PToolStripMenuItem.PerformClick()
-                Dim Lines() As String = File.ReadAllLines(Path.Combine(Application.StartupPath, "PrintConfigHGM7XXXTemp.hgm"))
-                Assert.Equal("Controller Type=HGM7210", Lines(0))
-                Assert.True(Lines.Length > 100)
-                Assert.DoesNotContain(Info(info_Text.打印发生错误), Messages)
-                Assert.True(GetType(FrmMain).GetField("PageNum", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F) > 1)
+                Directory.CreateDirectory(PdfFolder)
+                For Each Language As ToolStripMenuItem In {F.英文ToolStripMenuItem, F.中文ToolStripMenuItem}
+                    Language.PerformClick()
+                    Dim Before() As String = Directory.GetFiles(PdfFolder, "*.pdf")
+                    F.打印PToolStripMenuItem.PerformClick()
+                    Dim Lines() As String = File.ReadAllLines(Path.Combine(Application.StartupPath, "PrintConfigHGM7XXXTemp.hgm"))
+                    Assert.Equal(IIf(InitValue(1) = 0, "控制器型号=HGM7210", "Controller Type=HGM7210"), Lines(0))
+                    Assert.True(Lines.Length > 100)
+                    Assert.DoesNotContain(Info(info_Text.打印发生错误), Messages)
+                    Assert.True(GetType(FrmMain).GetField("PageNum", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F) > 1)
+                    Dim Printed() As String = PrintedLines(Before)
+                    Assert.All(Lines.Where(Function(l) l.Trim() <> ""), Sub(l) Assert.Contains(Normal(l), Printed))
+                Next
+                F.英文ToolStripMenuItem.PerformClick()
             End Sub)
     End Sub
 
@@ -212,8 +250,17 @@ Public Class JobTests
         Run(Sub()
                 Dim F As FrmMain = Ready()
                 OperatePW(0, 0) = "11" : OperatePW(0, 1) = "22" : OperatePW(1, 0) = "33"
+                Dim TypedIntoBox As Boolean = False
+                OnDialog = Sub(Dialog)
+                               CType(Dialog, InPW).TextBox1.Text = "1"
+                               CType(Dialog, InPW).CancelButton1.Focus()
+                               CType(Dialog, InPW).CancelButton1.PerformClick()
+                           End Sub
+                F.操作权限ToolStripMenuItem.PerformClick()
                 OnDialog = Sub(Dialog)
                                If TypeOf Dialog Is InPW Then
+                                   ' After a cancelled opening, what is typed at once goes to an empty password box.
+                                   TypedIntoBox = Dialog.ActiveControl Is CType(Dialog, InPW).TextBox1 And CType(Dialog, InPW).TextBox1.Text = ""
                                    CType(Dialog, InPW).TextBox1.Text = OperatePW(0, 1)
                                    CType(Dialog, InPW).OkButton.PerformClick()
                                ElseIf TypeOf Dialog Is OperateSet Then
@@ -222,6 +269,7 @@ Public Class JobTests
                                End If
                            End Sub
                 F.操作权限ToolStripMenuItem.PerformClick()
+                Assert.True(TypedIntoBox)
                 Assert.Equal(2, OperatePower)
                 Assert.Equal("9876", OperatePW(1, 0))
                 Assert.Contains("=9876", File.ReadAllText(Path.Combine(Application.StartupPath, "Init.ini")))
@@ -241,6 +289,7 @@ Public Class JobTests
                 IndataConfig(40) = 118
                 Choose(F, "Engine Options")
                 Dim Page As Frm_Engine = fr
+                Assert.Equal("Engine Options", Page.GroupBox5.Text)
                 Assert.Equal(118D, Page.NumericUpDown1.Value)
                 Page.NumericUpDown1.Value = 130
                 Page.CheckBox6.Checked = True : Page.CheckBox9.Checked = False : Page.CheckBox10.Checked = True
@@ -257,6 +306,7 @@ Public Class JobTests
                 IndataConfig(Content) = 31
                 Choose(F, "UserCombiOutput3-4")
                 Dim Page As Frm_Out_Relay_Com = fr
+                Assert.Equal("AND Output", Page.GroupBox6.Text)
                 Assert.Equal(31, Page.ComboBox57.SelectedIndex)
                 Assert.Equal("031 Reserved", Page.ComboBox57.Text)
                 Page.ComboBox58.SelectedIndex = 46
@@ -329,8 +379,7 @@ Public Class JobTests
                                 Nodes.AddRange(Node.Nodes.Cast(Of TreeNode))
                             Next
                         Next
-                        ' The DC model's battery nodes have no page in TreeViewEvents; they are left out.
-                        For Each Node As TreeNode In Nodes.Where(Function(n) n.Name <> "蓄电池组设置" AndAlso (n.Parent Is Nothing OrElse n.Parent.Name <> "蓄电池组设置"))
+                        For Each Node As TreeNode In Nodes
                             F.TreeView1.SelectedNode = Node
                         Next
                         Assert.True(Messages.Count = 0, Model.Text & ": " & String.Join(" / ", Messages))
@@ -398,7 +447,7 @@ Public Class JobTests
                 Dim Page As Frm_Calibrate_VoltCurrent = fr
                 Assert.Equal("Data Adjust", F.TreeView1.Nodes(2).Nodes(1).Text)
                 Assert.True(Pump(Function() Page.Label11.Text = "230" And JZSJData(10) = 1000 And Page.Button6.Enabled))
-                Assert.False(Page.GroupBox2.Enabled, "no mains on this model")
+                Assert.True(Pump(Function() Not Page.GroupBox2.Enabled), "no mains on this model")
                 OperatePower = 1
                 Page.NumericUpDown6.Value = 240
                 Page.Button6.PerformClick()
@@ -413,25 +462,22 @@ Public Class JobTests
             End Sub)
     End Sub
 
-    <Fact> Public Sub Tools_WritesLanguageStringsAndNewCharacters()
+    <Fact> Public Sub Tools_WritesLanguageStringsAndNewCharactersWhileItsWindowStaysOpen()
         Run(Sub()
                 Dim F As FrmMain = Ready()
-                Dim Clicked As Boolean = False
-                OnDialog = Sub(Dialog)
-                               Dim Tool As Frm_Translate = Dialog
-                               If Not Clicked Then
-                                   Tool.TextBox1.Text = "Hello" & vbCrLf & "测量"
-                                   Tool.Button2.PerformClick()
-                                   Clicked = True
-                               ElseIf Tool.Button2.Enabled Then
-                                   Tool.Close()
-                               End If
-                           End Sub
+                OnDialog = Sub(Dialog) Dialog.Close()
                 F.系统工具TToolStripMenuItem.PerformClick()
+                Dim Tool As Frm_Translate = Application.OpenForms.OfType(Of Frm_Translate).Single()
+                Tool.TextBox1.Text = "Hello" & vbCrLf & "测量" & String.Concat(Enumerable.Repeat(vbCrLf & "Language string", 48))
+                Tool.Button2.PerformClick()
+                Assert.True(Pump(Function() Tool.Button2.Enabled, 60), "the write ends and the button comes back")
+                Assert.True(Tool.Visible)
                 Assert.Contains(Info(info_Text.模块配置写入完成), Messages)
                 Assert.Contains("flash write " & Hex(MainOtherString_Addr), DeviceLog())
                 Assert.StartsWith("48656C6C6F20", MenuString)
+                Assert.Equal(50 * 44, MenuString.Length)
                 Assert.True(Pump(Function() OtherStrWord.Contains("测")))
+                Tool.Close()
             End Sub)
     End Sub
 
