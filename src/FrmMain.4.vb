@@ -111,7 +111,7 @@ Partial Public Class FrmMain
         ' Values above 254 or below 1 become 1, and Val gives 0 for non-numeric text; e.g. "300"
         ' and "abc" both give 1, while "12" gives 12.
         ModAddr = IIf(Val(ToolStripTextBox3.Text) > 254 Or Val(ToolStripTextBox3.Text) < 1, 1, Val(ToolStripTextBox3.Text))
-        If ToolStripTextBox3.Text <> Str(ModAddr) Then ToolStripTextBox3.Text = ModAddr
+        If ToolStripTextBox3.Text <> CStr(ModAddr) Then ToolStripTextBox3.Text = ModAddr
     End Sub
 
 
