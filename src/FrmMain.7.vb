@@ -411,13 +411,8 @@ Partial Public Class FrmMain
 
         Try
             ' Mono's Print writes the file in UTF-8, so both languages read it back in UTF-8.
-            If Define.InitValue(1) = 0 Then
-                streamToPrint = New _
-                  StreamReader(Application.StartupPath & "\PrintConfigHGM7XXXTemp.hgm", System.Text.Encoding.UTF8)
-            Else
-                streamToPrint = New _
-                  StreamReader(Application.StartupPath & "\PrintConfigHGM7XXXTemp.hgm")
-            End If
+            streamToPrint = New _
+              StreamReader(Application.StartupPath & "\PrintConfigHGM7XXXTemp.hgm")
 
             printFont = New Font("Arial", 10)
             Dim pd As New PrintDocument()

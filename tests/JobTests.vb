@@ -194,7 +194,8 @@ Public Class JobTests
                  Dim Pdf As String = Directory.GetFiles(PdfFolder, "*.pdf").Except(Before).FirstOrDefault()
                  If Pdf Is Nothing Then Return False
                  ' cups-pdf writes the file in place: it is read once its size has held for a second.
-                 If New FileInfo(Pdf).Length <> Size Then Size = New FileInfo(Pdf).Length : Since = Now : Return False
+                 Dim Length As Long = New FileInfo(Pdf).Length
+                 If Length <> Size Then Size = Length : Since = Now : Return False
                  If Now < Since.AddSeconds(1) Then Return False
                  Dim Reader As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & Pdf & """ -") With {
                      .UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = System.Text.Encoding.UTF8})
