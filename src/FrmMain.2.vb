@@ -183,6 +183,7 @@ Partial Public Class FrmMain
                 fr.Visible = False
                 fr.Visible = True
                 fr.Enabled = True
+                ReadWriteFlag = False ' reloaded once; later enable changes store the edits
             Else
                 MsgBox(Common.Info(ParaSet.info_Text.文件类型错误), MsgBoxStyle.Exclamation, Common.Info(ParaSet.info_Text.提示))
                 FileClose(arrFile)

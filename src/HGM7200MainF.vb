@@ -455,6 +455,7 @@ Module HGM7200MainF
                     InData.CopyTo(IndataConfig, 0)
                     ReadWriteFlag = True '刷新编辑器
                     fr.Enabled = False : fr.Visible = False : fr.Visible = True : fr.Enabled = True
+                    ReadWriteFlag = False ' reloaded once; later enable changes store the edits
                     InitValue(enum_initvalue.RealTimeControlType) = RealTimeControlType  '真正的模块型号HGM7xxxx
                     FrmMain.ToolStripTextBox4.Text = DisplayName & IIf(InitValue(enum_initvalue.MenuLanguage) = 1, "Module", "模块")
                     FrmMain.ToolStripTextBox4.Visible = True

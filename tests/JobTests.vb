@@ -106,11 +106,13 @@ Public Class JobTests
     <Fact> Public Sub WriteConfiguration_WritesChangedRegistersAndNewLabelCharacters()
         Run(Sub()
                 Dim F As FrmMain = Ready()
+                Choose(F, "Engine Options")
                 F.ToolStripButton9.PerformClick()
                 Assert.True(Pump(Function() Messages.Contains(Info(info_Text.读取配置完成))))
                 Messages.Clear()
                 OperatePower = 1
-                IndataConfig(40) = 121
+                Dim Page As Frm_Engine = fr
+                Page.NumericUpDown1.Value = 121
                 IndataConfig(685) = 22
                 Config_string.传感器2字符串 = "燃油"
                 Dim Before As Integer = DeviceLog().Length
