@@ -57,7 +57,7 @@ Public Class JobTests
                 F.ToolStripSplitButton1.SelectedItem = "USB"
                 Dim Port As String = Environ("HGM_USB_PORT")
                 Environment.SetEnvironmentVariable("HGM_USB_PORT", "1")
-                GetType(FrmMain).Assembly.GetType("HGM7X00.USB_HID").GetField("Link", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
+                UsbLink.SetValue(Nothing, Nothing)
                 Dim Images As New HashSet(Of Object)
                 Pump(Function()
                          Images.Add(F.ToolStripStatusLabel2.Tag)
@@ -370,8 +370,7 @@ Public Class JobTests
                 Dim F As FrmMain = Ready()
                 For Each Language As ToolStripMenuItem In {F.中文ToolStripMenuItem, F.英文ToolStripMenuItem}
                     Language.PerformClick()
-                    For Each Model As ToolStripMenuItem In {F.HGM7110MenuItem, F.HGM7120MenuItem, F.HGM7210MenuItem, F.HGM7220MenuItem,
-                                                            F.HGM7110AToolStripMenuItem2, F.HGM7120AToolStripMenuItem2, F.HGM7110DCToolStripMenuItem2}
+                    For Each Model As ToolStripMenuItem In ModelItems(F)
                         Model.PerformClick()
                         Messages.Clear()
                         Dim Nodes As New List(Of TreeNode)

@@ -61,19 +61,18 @@ Public Class RuleTests
                                            End Sub) With {.IsBackground = True}
         Server.Start()
         Dim Port As String = Environ("HGM_USB_PORT")
-        Dim Link As Reflection.FieldInfo = GetType(FrmMain).Assembly.GetType("HGM7X00.USB_HID").GetField("Link", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
         Run(Sub()
                 Dim F As FrmMain = MainWindow()
                 F.TmrMain.Stop()
                 Try
                     Environment.SetEnvironmentVariable("HGM_USB_PORT", CType(Listener.LocalEndpoint, IPEndPoint).Port)
-                    Link.SetValue(Nothing, Nothing)
+                    UsbLink.SetValue(Nothing, Nothing)
                     USB_Com = True
                     Assert.False(ReadWriteData(1, 3, 100, 1))
                     Assert.True(ComData_Err)
                 Finally
                     Environment.SetEnvironmentVariable("HGM_USB_PORT", Port)
-                    Link.SetValue(Nothing, Nothing)
+                    UsbLink.SetValue(Nothing, Nothing)
                     F.TmrMain.Start()
                 End Try
             End Sub)
@@ -98,8 +97,7 @@ Public Class RuleTests
     <Fact> Public Sub FreshMenuSelect_ChecksOneModelAndRebuildsTheTreeWhenAsked()
         Run(Sub()
                 Dim F As FrmMain = MainWindow()
-                Dim Items() As ToolStripMenuItem = {F.HGM7110MenuItem, F.HGM7120MenuItem, F.HGM7210MenuItem, F.HGM7220MenuItem,
-                    F.HGM7110AToolStripMenuItem2, F.HGM7120AToolStripMenuItem2, F.HGM7110DCToolStripMenuItem2}
+                Dim Items() As ToolStripMenuItem = ModelItems(F)
                 FreshMenuSelect("HGM7120A")
                 Assert.Equal({F.HGM7120AToolStripMenuItem2}, Items.Where(Function(i) i.Checked))
                 FreshMenuSelect("HGM7110-DC", True)

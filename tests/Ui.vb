@@ -86,10 +86,19 @@ Public Module Ui
         Return Nothing
     End Function
 
-    ''' <summary>The program's main window, started once as the program starts it.</summary>
     ''' <summary>The page the program opened at start.</summary>
     Public StartPage As Form
 
+    ''' <summary>The USB link the program keeps open; set to Nothing, the next exchange connects anew.</summary>
+    Public ReadOnly UsbLink As Reflection.FieldInfo = GetType(FrmMain).Assembly.GetType("HGM7X00.USB_HID").GetField("Link", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+
+    ''' <summary>The model items of the Options menu, one for each model.</summary>
+    Public Function ModelItems(ByVal F As FrmMain) As ToolStripMenuItem()
+        Return {F.HGM7110MenuItem, F.HGM7120MenuItem, F.HGM7210MenuItem, F.HGM7220MenuItem,
+                F.HGM7110AToolStripMenuItem2, F.HGM7120AToolStripMenuItem2, F.HGM7110DCToolStripMenuItem2}
+    End Function
+
+    ''' <summary>The program's main window, started once as the program starts it.</summary>
     Public Function MainWindow() As FrmMain
         Dim Form As FrmMain = HGM7X00.My.MyProject.Forms.FrmMain
         If Not Form.Visible Then
