@@ -355,6 +355,8 @@ Err_Handle:
                 If ComState Then Exit Do
                 ComNumRatio -= 1
             Loop While (ComNumRatio > 0)
+            ' A chunk that failed all three tries ends the read, so the later chunks are not read.
+            If Not ComState Then Exit Do
             ' Moves to the next chunk. Num advances both the register address and the InData
             ' index, and ByteNum is cleared so the reply length is recomputed for the remainder.
             If DataLeng > Num1 And FunNum <> 1 And FunNum <> 5 And FunNum <> 6 Then
@@ -483,6 +485,8 @@ Com_Exit:
                 Application.DoEvents()
             Loop
             Tmr_Rxd.Enabled = False
+            ' The timer ends the wait only when no reply came.
+            If Tmr_Rxd_Flag Then GoTo Com_Exit
             If DataLeng > Num1 Then
                 Num += Num1
                 DataLeng -= Num1

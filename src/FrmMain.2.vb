@@ -25,6 +25,7 @@ Partial Public Class FrmMain
         Dim i As UShort
         Dim ints As UShort
         Dim openDia As New OpenFileDialog            ' 定义一个文件操作对话框实例
+        Dim OldConfig() As UShort = IndataConfig.Clone(), OldStrings As _Config_string = Config_string
         Addr = 0
         arrCurrent = 0
         TemName = ""
@@ -75,6 +76,8 @@ Partial Public Class FrmMain
 
                 arrFile = FreeFile
                 FileOpen(arrFile, FileName, OpenMode.Input)
+                ' A value that is not a whole number from 0 to 65535 refuses the file at BadValue.
+                On Error GoTo BadValue
                 While Not EOF(arrFile)
                     Input(arrFile, TemName)
                     TemName = TemName.Substring(TemName.IndexOf("=") + 1)
@@ -165,7 +168,6 @@ Partial Public Class FrmMain
                     If f >= 2 Then
                         Addr = Addr + i
                         If i = 0 Then
-                            ' CUShort throws for text that is not a whole number from 0 to 65535.
                             IndataConfig(Addr) = CUShort(TemName)
                         End If
                     Else
@@ -174,6 +176,7 @@ Partial Public Class FrmMain
 
                     Addr = Addr + 1 '读取数据
                 End While
+                On Error GoTo 0
 
                 FileClose(arrFile)
 
@@ -192,6 +195,12 @@ Partial Public Class FrmMain
             End If
 
         End If
+        Exit Sub
+BadValue:
+        ' The file is closed and the values and labels it had loaded are put back.
+        FileClose(arrFile)
+        OldConfig.CopyTo(IndataConfig, 0) : Config_string = OldStrings
+        MsgBox(Common.Info(ParaSet.info_Text.文件类型错误), MsgBoxStyle.Exclamation, Common.Info(ParaSet.info_Text.提示))
     End Sub
 
 

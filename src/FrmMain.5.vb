@@ -446,7 +446,7 @@ Partial Public Class FrmMain
                             If InitValue(1) = 0 Then
                                 MsgBox("当前版本:" & OldVersionNo & vbCrLf & "您的测试软件已经是最新版本!")
                             ElseIf InitValue(1) = 1 Then
-                                MsgBox("Current Version:" & NewUpDateNo & vbCrLf & "Your test software is the latest version!")
+                                MsgBox("Current Version:" & OldVersionNo & vbCrLf & "Your test software is the latest version!")
                             End If
                         Case 2
                             If InitValue(1) = 0 Then

@@ -42,7 +42,7 @@ Partial Public Class FrmMain
 
             If Define.InitValue(1) = 0 Then '简体
                 Print(filenum, "控制器型号=" & Define.InitValue(0) & vbCrLf)
-                For i = 0 To 757
+                For i = 0 To 771
                     If i >= 353 And i < 760 Then
                         ' Raw values above 32768 are passed through Cint16 before printing. A
                         ' value of exactly 32768 takes the plain branch.
@@ -74,6 +74,8 @@ Partial Public Class FrmMain
                             jj = i - 161
                         ElseIf i >= 537 And i <= 553 Then
                             jj = i - 189
+                        Else
+                            Continue For
                         End If
 
                         Select Case i
@@ -185,12 +187,12 @@ Partial Public Class FrmMain
                                 sent = Define.GetName(i) & "=使能"
                             End If
 
-                        ElseIf i >= 760 And i <= 694 Then
-                            jj = i - 84 - 60 - 26 - 253
+                        ElseIf i >= 760 And i <= 771 Then
+                            jj = i - 77 - 84 - 60 - 26 - 253
                             Select Case i
-                                Case 683, 685, 687, 689, 691, 693
+                                Case 760, 762, 764, 766, 768, 770
                                     sent = Define.GetName(i) & "=" & ParaSet.OutputAv_C(Define.IndataConfig(i))
-                                Case 684, 686, 688, 690, 692, 694
+                                Case 761, 763, 765, 767, 769, 771
                                     sent = Define.GetName(i) & "=" & ParaSet.Output_C(Define.IndataConfig(i))
                             End Select
                         Else
@@ -208,7 +210,7 @@ Partial Public Class FrmMain
             Else
                 ' English labels; otherwise this follows the Chinese branch, using the _E tables.
                 Print(filenum, "Controller Type=" & Define.InitValue(0) & vbCrLf)
-                For i = 0 To 694
+                For i = 0 To 771
                     If i >= 353 And i < 760 Then
                         If Define.IndataConfig(i) > 32768 Then
 
@@ -217,38 +219,40 @@ Partial Public Class FrmMain
                             sent = Define.GetName(i) & "=" & CStr(Define.IndataConfig(i))
                         End If
 
-                        If i >= 353 And i <= 281 Then
-                            jj = i - 129
-                        ElseIf i >= 285 And i <= 292 Then
-                            jj = i - 132
-                        ElseIf i >= 319 And i <= 329 Then
-                            jj = i - 26 - 132
-                        ElseIf i >= 333 And i <= 335 Then
-                            jj = i - 3 - 26 - 132
-                        ElseIf i >= 340 And i <= 343 Then
-                            jj = i - 4 - 3 - 132 - 26
-                        ElseIf i >= 370 And i <= 372 Then
-                            jj = i - 191
-                        ElseIf i >= 383 And i <= 386 Then
-                            jj = i - 10 - 191
-                        ElseIf i >= 413 And i <= 433 Then
-                            jj = i - 227
-                        ElseIf i >= 460 And i <= 476 Then
-                            jj = i - 253
-                        ElseIf i >= 503 And i <= 507 Then
-                            jj = i - 26 - 253
-                        ElseIf i >= 518 And i <= 522 Then
-                            jj = i - 10 - 26 - 253
-                        ElseIf i >= 533 And i <= 537 Then
-                            jj = i - 20 - 26 - 253
-                        ElseIf i >= 548 And i <= 552 Then
-                            jj = i - 30 - 26 - 253
-                        ElseIf i >= 563 And i <= 567 Then
-                            jj = i - 40 - 26 - 253
-                        ElseIf i >= 578 And i <= 582 Then
-                            jj = i - 50 - 26 - 253
-                        ElseIf i >= 593 And i <= 597 Then
-                            jj = i - 60 - 26 - 253
+                        ' The ranges are those of the Chinese branch, then the inputs 580 to 674;
+                        ' their slots run on from 147, so 353 goes to 147 and 674 to 258.
+                        If i >= 353 And i <= 358 Then
+                            jj = i - 77 - 129
+                        ElseIf i >= 362 And i <= 369 Then
+                            jj = i - 77 - 132
+                        ElseIf i >= 396 And i <= 406 Then
+                            jj = i - 77 - 26 - 132
+                        ElseIf i >= 410 And i <= 412 Then
+                            jj = i - 77 - 3 - 26 - 132
+                        ElseIf i >= 417 And i <= 420 Then
+                            jj = i - 77 - 4 - 3 - 132 - 26
+                        ElseIf i >= 447 And i <= 449 Then
+                            jj = i - 77 - 191
+                        ElseIf i >= 460 And i <= 463 Then
+                            jj = i - 77 - 10 - 191
+                        ElseIf i >= 490 And i <= 510 Then
+                            jj = i - 77 - 227
+                        ElseIf i >= 537 And i <= 553 Then
+                            jj = i - 77 - 253
+                        ElseIf i >= 580 And i <= 584 Then
+                            jj = i - 77 - 26 - 253
+                        ElseIf i >= 595 And i <= 599 Then
+                            jj = i - 77 - 10 - 26 - 253
+                        ElseIf i >= 610 And i <= 614 Then
+                            jj = i - 77 - 20 - 26 - 253
+                        ElseIf i >= 625 And i <= 629 Then
+                            jj = i - 77 - 30 - 26 - 253
+                        ElseIf i >= 640 And i <= 644 Then
+                            jj = i - 77 - 40 - 26 - 253
+                        ElseIf i >= 655 And i <= 659 Then
+                            jj = i - 77 - 50 - 26 - 253
+                        ElseIf i >= 670 And i <= 674 Then
+                            jj = i - 77 - 60 - 26 - 253
                         Else
                             ' In this branch, indices outside the listed ranges are skipped rather
                             ' than stored.
@@ -368,12 +372,12 @@ Partial Public Class FrmMain
                                 sent = Define.GetName(i) & "=Enable"
                             End If
 
-                        ElseIf i >= 760 And i <= 694 Then
-                            jj = i - 84 - 60 - 26 - 253
+                        ElseIf i >= 760 And i <= 771 Then
+                            jj = i - 77 - 84 - 60 - 26 - 253
                             Select Case i
-                                Case 683, 685, 687, 689, 691, 693
+                                Case 760, 762, 764, 766, 768, 770
                                     sent = Define.GetName(i) & "=" & ParaSet.OutputAv_E(Define.IndataConfig(i))
-                                Case 684, 686, 688, 690, 692, 694
+                                Case 761, 763, 765, 767, 769, 771
                                     sent = Define.GetName(i) & "=" & ParaSet.Output_E(Define.IndataConfig(i))
                             End Select
                         Else

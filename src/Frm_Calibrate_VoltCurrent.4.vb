@@ -167,11 +167,12 @@ Partial Public Class Frm_Calibrate_VoltCurrent
 
     Private Sub Button53_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button53.Click
         ReDim JZDataBuf(3)
-        ' Inputs in this group are scaled by 10 before the ratio, so the result lands on the same
-        ' 1000-is-unity scale as the voltage factors.
-        JZDataBuf(0) = NumericUpDown24.Value * 10 * RXishu.Other(0) / (Math.Abs(RValue.Other(0) - 1) + 1)
-        JZDataBuf(1) = NumericUpDown25.Value * 10 * RXishu.Other(1) / (Math.Abs(RValue.Other(1) - 1) + 1)
-        JZDataBuf(2) = NumericUpDown26.Value * 10 * RXishu.Other(2) / (Math.Abs(RValue.Other(2) - 1) + 1)
+        ' Each input is scaled as its own button scales it (Button49 to Button51), to the unit of
+        ' the reading shown beside it. The fourth word, offset 4, writes back the stored factor.
+        JZDataBuf(0) = NumericUpDown24.Value * RXishu.Other(0) / (Math.Abs(RValue.Other(0) - 1) + 1)
+        JZDataBuf(1) = NumericUpDown25.Value * 100 * RXishu.Other(1) / (Math.Abs(RValue.Other(1) - 1) + 1)
+        JZDataBuf(2) = NumericUpDown26.Value * 100 * RXishu.Other(2) / (Math.Abs(RValue.Other(2) - 1) + 1)
+        JZDataBuf(3) = JZSJData(4)
         If JZDataBuf(0) < 700 Or JZDataBuf(0) > 1300 Or JZDataBuf(1) < 700 Or JZDataBuf(1) > 1300 Or _
             JZDataBuf(2) < 700 Or JZDataBuf(2) > 1300 Or JZDataBuf(3) < 700 Or JZDataBuf(3) > 1300 Then
             MsgBox(ParaSet.info_Text.误差太大_不能写入.Info, MsgBoxStyle.Information, ParaSet.info_Text.提示.Info)

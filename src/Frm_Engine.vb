@@ -143,7 +143,7 @@ Public Class Frm_Engine
     Public Sub WriteValue()
         '-------------------------------------------------
         Define.IndataConfig(40) = NumericUpDown1.Value
-        Define.IndataConfig(39) = ComboBox1.SelectedIndex
+        If ComboBox1.SelectedIndex >= 0 Then Define.IndataConfig(39) = ComboBox1.SelectedIndex
         Define.IndataConfig(41) = TrackBar1.Value
         Define.IndataConfig(42) = TrackBar2.Value
         Define.IndataConfig(72) = NumericUpDown2.Value

@@ -224,16 +224,16 @@ Public Class Frm_Out_Relay_Com
             i += 1
             If i Mod 3 = 1 Then
                 PoinS_Av += 1
-                ' An unselected combo gives SelectedIndex -1, and that value is written as it is.
-                Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Av & "或输出1有效类型"))) = Cur_S.SelectedIndex
+                ' An unselected combo (SelectedIndex -1, after a failed read) keeps the stored value.
+                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Av & "或输出1有效类型"))) = Cur_S.SelectedIndex
             End If
             If i Mod 3 = 2 Then
                 PoinS_Input += 1
-                Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Input & "或输出2有效类型"))) = Cur_S.SelectedIndex
+                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Input & "或输出2有效类型"))) = Cur_S.SelectedIndex
             End If
             If i Mod 3 = 0 Then
                 PoinS_Output += 1
-                Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Output & "与输出有效类型"))) = Cur_S.SelectedIndex
+                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Output & "与输出有效类型"))) = Cur_S.SelectedIndex
             End If
         Next
 
@@ -259,15 +259,15 @@ Public Class Frm_Out_Relay_Com
             i += 1
             If i Mod 3 = 1 Then
                 PoinS_Av += 1
-                Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Av & "或输出1内容"))) = Cur_S.SelectedIndex
+                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Av & "或输出1内容"))) = Cur_S.SelectedIndex
             End If
             If i Mod 3 = 2 Then
                 PoinS_Input += 1
-                Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Input & "或输出2内容"))) = Cur_S.SelectedIndex
+                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Input & "或输出2内容"))) = Cur_S.SelectedIndex
             End If
             If i Mod 3 = 0 Then
                 PoinS_Output += 1
-                Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Output & "与输出内容"))) = Cur_S.SelectedIndex
+                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Output & "与输出内容"))) = Cur_S.SelectedIndex
             End If
         Next
     End Sub

@@ -21,6 +21,7 @@ Public Class Frm_面板
         ' Reentry guard. DoEvents inside the drawing loop lets the next timer tick run while a
         ' frame is still being drawn, and that second call must return at once.
         If LCDDisEnd = False Then
+            G_LCD.Dispose() : P_LCD.Dispose()
             Exit Sub
         End If
         '全局进入该程序时,通讯数据异常
@@ -201,10 +202,14 @@ Public Class Frm_面板
 
         ' The frame is painted straight onto the control and is not kept. A repaint of the control
         ' clears it until the next tick draws again.
-        Me.LCD.CreateGraphics.DrawImage(P_LCD, 0, 0)
+        With Me.LCD.CreateGraphics
+            .DrawImage(P_LCD, 0, 0)
+            .Dispose()
+        End With
 
 myDone:
 
+        G_LCD.Dispose() : P_LCD.Dispose()
         LCDDisEnd = True
 
     End Sub
@@ -267,7 +272,7 @@ myDone:
         If Type10or20 = 0 Then
             ControlName.Cursor = Cursors.Hand
         Else
-            If Not ControlName Is Label9 Or Not ControlName Is Label2 Then
+            If Not ControlName Is Label9 And Not ControlName Is Label2 Then
                 ControlName.Cursor = Cursors.Hand
             End If
         End If

@@ -54,12 +54,13 @@ Module HGM7200MainF
                     ' in a table.
                     E1 = InStr(StrWord, Temp, CompareMethod.Text)
                     If E1 = 0 Then
-                        ' After each miss, E1 equals the lengths of the tables already searched.
-                        ' The result therefore stays a 1-based position in the three tables joined
-                        ' end to end.
+                        ' After a miss in OtherStrWord, E1 equals the length of StrWord. A hit
+                        ' stays a 1-based position in the three tables joined end to end, and a
+                        ' miss in all three leaves 0.
                         E1 = InStr(OtherStrWord, Temp, CompareMethod.Text) + Len(StrWord)
                         If E1 = Len(StrWord) Then
-                            E1 = InStr(LabelStrWord, Temp, CompareMethod.Text) + Len(StrWord) + Len(OtherStrWord)
+                            E1 = InStr(LabelStrWord, Temp, CompareMethod.Text)
+                            If E1 > 0 Then E1 = E1 + Len(StrWord) + Len(OtherStrWord)
                         End If
                     End If
                     If E1 = 0 Then
@@ -94,12 +95,12 @@ Module HGM7200MainF
             If E0 = &H1FF Then E0 = &H20
             '把最后一个单字符写到第一个单元的高Byte中
             E1 = &H20 : E2 = &H20
-            ' Cnt2 + TCnt1 is one past the number of bytes used. The parity test writes one word
-            ' for every second remaining byte up to 20, and the first of these words carries the
-            ' leftover byte E0 in its low byte. Example: "AB" fills word 0, then k = 4, 6 ... 20
-            ' adds nine words of spaces.
+            ' Cnt2 + TCnt1 is one past the number of bytes used. Every even k writes one word, so
+            ' the words reach ten, and the first of these words carries the leftover byte E0 in
+            ' its low byte. Example: "AB" fills word 0, then k = 4, 6 ... 20 adds nine words of
+            ' spaces.
             For k = Cnt2 + TCnt1 To 20
-                If (k + TCnt1 - 1) Mod 2 = 1 Then
+                If (k - 1) Mod 2 = 1 Then
                     IndataConfig(N + i) = (E1 << 8) + E0
                     i = i + 1
                     E0 = &H20
@@ -278,7 +279,7 @@ Module HGM7200MainF
         ' the module, and maps each index to its register block. Example: index &H30 is 9 past
         ' &H27, so it goes to register 1209. Returns True only when the loop reaches the last
         ' index.
-        Dim k As UShort
+        Dim k As Integer
         Dim C_Addr As UShort = &H0
         Dim i As Boolean = False
         WriteConfig = False '设置参数操作失败，写入参数中有错误，则显示错误信息，并返回到CmdComm.WConfig = 0;
@@ -296,9 +297,9 @@ Module HGM7200MainF
                 If k >= &H103 And k < &H161 Then
                     C_Addr = 1900 + k - &H103
                     ' All three statements belong to the If. When RealTimeData(171) is below 24,
-                    ' the first changed word at &H115 or above moves k to &H161, and the loop goes
-                    ' on from the next index.
-                    If RealTimeData(171) < 24 And k >= &H115 Then k = &H161 : Continue For '不写入大于7100的参数
+                    ' the first changed word at &H115 or above moves k to &H160, and the loop goes
+                    ' on from &H161.
+                    If RealTimeData(171) < 24 And k >= &H115 Then k = &H160 : Continue For '不写入大于7100的参数
                 End If
                 If k >= &H161 And k < &H244 Then C_Addr = 2000 + k - &H161 '小排序
                 If k >= &H244 And k < &H2AD Then C_Addr = 2500 + k - &H244
@@ -586,6 +587,7 @@ MarkNext11:
                 If ComCmd.WriteFlag Then Exit Select
                 If ComCmd.WConfig Then FrmMain.ToolStripProgressBar1.Value = 20 Else FrmMain.ToolStripProgressBar1.Value = 40
                 WriteFlashZK()
+                If WorkNum = 0 Then Exit Select
                 ' WriteUcode runs after the glyphs and sets ReadUcode, so the tables are read back
                 ' on a later cycle.
                 WriteUcode()
@@ -674,7 +676,11 @@ MarkNext11:
             ' C_Addr counts bytes. 2 is register 1, right after the StrWord count, and 8 is
             ' register 4, where Case 15 starts reading the codes.
             C_Addr = 2 '第一步已经写入, 2=一个MODBUS地址代表两个字节
-            ReadWriteData(0, 6, ChineseUcode_Addr, Len(StrWord), 0)
+            If Not ReadWriteData(0, 6, ChineseUcode_Addr, Len(StrWord), 0) Then
+                MsgBox(Info(info_Text.写入数据失败))
+                Frm_Translate.Button2.Enabled = True
+                WorkNum = 0 : Exit Sub
+            End If
         Else
             C_Addr = 2
         End If

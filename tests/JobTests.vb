@@ -160,6 +160,7 @@ Public Class JobTests
     <Fact> Public Sub SaveThenOpen_RoundTripsValuesAndLabels_AndRefusesOtherFiles()
         Dim Saved As String = Path.Combine(Path.GetTempPath(), "hgm-test.hgm")
         Dim Other As String = Path.Combine(Path.GetTempPath(), "other.hgm")
+        Dim Bad As String = Path.Combine(Path.GetTempPath(), "bad.hgm")
         File.WriteAllText(Other, "File version=Ver3.0" & vbCrLf & "Controller Type=HGM9510" & vbCrLf & "x=1" & vbCrLf)
         Run(Sub()
                 Dim F As FrmMain = Ready()
@@ -182,6 +183,14 @@ Public Class JobTests
                 F.OpenToolStripMenuItem.PerformClick()
                 Assert.Equal(77, IndataConfig(40))
                 Assert.Equal("OIL", Config_string.传感器1字符串)
+                ' A value that is no number refuses the file and leaves the values as they were.
+                File.WriteAllLines(Bad, Lines.Select(Function(l, n) If(n = 102, GetName(100) & "=x", l)))
+                IndataConfig(40) = 1 : Target = Bad
+                F.OpenToolStripButton.PerformClick()
+                Assert.Contains(Info(info_Text.文件类型错误), Messages)
+                Assert.Equal(1, IndataConfig(40))
+                Messages.Clear()
+                IndataConfig(40) = 77
                 Target = Other
                 F.OpenToolStripButton.PerformClick()
                 Assert.Contains(Info(info_Text.文件类型错误), Messages)
@@ -225,6 +234,10 @@ Public Class JobTests
                     Dim Lines() As String = File.ReadAllLines(Path.Combine(Application.StartupPath, "PrintConfigHGM7XXXTemp.hgm"))
                     Assert.Equal(IIf(InitValue(1) = 0, "控制器型号=HGM7210", "Controller Type=HGM7210"), Lines(0))
                     Assert.True(Lines.Length > 100)
+                    For Each Index As Integer In {353, 553}
+                        Assert.Contains(Lines, Function(l) l.StartsWith(GetName(Index) & "="))
+                    Next
+                    Assert.Contains(GetName(760) & "=" & If(InitValue(1) = 0, OutputAv_C, OutputAv_E)(IndataConfig(760)), Lines)
                     Assert.DoesNotContain(Info(info_Text.打印发生错误), Messages)
                     Assert.True(GetType(FrmMain).GetField("PageNum", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F) > 1)
                     Dim Printed() As String = PrintedLines(Before)
@@ -315,6 +328,16 @@ Public Class JobTests
                 Page.ComboBox58.SelectedIndex = 46
                 Choose(F, "UserCombiOutput5-6")
                 Assert.Equal(46, IndataConfig(760 + Mod_ComProtocol.HGM7200_Config_Output.自定义组合输出配置内容3或输出2内容))
+                ' A code out of range stops the read; closing the page keeps the stored codes.
+                Dim Kind As Integer = 760 + Mod_ComProtocol.HGM7200_Config_Output.自定义组合输出配置内容3或输出1有效类型
+                Dim Stored As UShort = IndataConfig(Kind)
+                IndataConfig(Kind) = 99
+                Choose(F, "UserCombiOutput3-4")
+                Assert.Contains("UserCombiOutput3-4   " & Info(info_Text.读取配置数据错误), Messages)
+                Choose(F, "UserCombiOutput5-6")
+                Assert.Equal(99, IndataConfig(Kind))
+                Assert.Equal(31, IndataConfig(Content))
+                IndataConfig(Kind) = Stored
             End Sub)
     End Sub
 
@@ -459,6 +482,10 @@ Public Class JobTests
                 Page.Button6.PerformClick()
                 Assert.Contains(Info(info_Text.误差太大_不能写入), Messages)
                 Assert.Equal(CUInt(0), ComCmd.WriteJZData)
+                Page.NumericUpDown24.Value = 500 : Page.NumericUpDown25.Value = 24.1D : Page.NumericUpDown26.Value = 3.2D
+                Page.Button53.PerformClick()
+                Assert.Equal(CUInt(601), ComCmd.WriteJZData)
+                Assert.True(Pump(Function() ComCmd.WriteJZData = 0 And DeviceLog().Contains("register 604 = 1000")))
                 Key(ChrW(10)) : Key(ChrW(26))
                 Assert.Equal(1, F.TreeView1.Nodes(2).Nodes.Count)
             End Sub)
