@@ -1,5 +1,4 @@
 Imports System.Windows.Forms
-Imports Microsoft.Office.Interop
 
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form

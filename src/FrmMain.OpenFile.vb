@@ -1,7 +1,5 @@
-Imports AxTeeChart
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
-Imports Microsoft.Office.Interop
 Imports System.Reflection
 Imports System.String
 Imports System.Math

@@ -4,7 +4,6 @@ Imports System.IO
 Imports System.Drawing
 Imports System.Drawing.Printing
 Imports System.Drawing.Drawing2D
-Imports Microsoft.Office.Interop
 Imports System.Windows.Forms
 #End Region
 #Region "Definitons"

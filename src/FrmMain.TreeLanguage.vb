@@ -1,7 +1,6 @@
 Imports System.Net
 Imports System.Reflection
 Imports System.Text
-Imports Microsoft.Office.Interop
 Imports System.Text.RegularExpressions
 
 Partial Public Class FrmMain

@@ -1,4 +1,3 @@
-Imports Microsoft.Office.Interop
 Partial Public Class Frm_Calibrate_VoltCurrent
     Inherits System.Windows.Forms.Form
 
