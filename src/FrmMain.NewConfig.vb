@@ -101,7 +101,7 @@ Partial Public Class FrmMain
         Define.fr.Enabled = True
 
         Initial_Value.Fun_Name_init()
-        printButton_Click()
+        PrintConfig()
 
     End Sub
 

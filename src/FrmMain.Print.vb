@@ -16,7 +16,7 @@ Partial Public Class FrmMain
     ''' in the startup folder, then prints that file. Define.InitValue(1) = 0 selects Chinese labels
     ''' (the _C tables); any other value selects English labels (the _E tables).
     ''' </summary>
-    Private Sub printButton_Click()
+    Private Sub PrintConfig()
         Dim filenum As Integer
         Dim wordnum As Integer
         ' Holds 501 slots (0 to 500) indexed by output position jj, not by parameter index i, so

@@ -63,12 +63,12 @@ Partial Public Class Frm_Calibrate_VoltCurrent
     ''' Clears both the timer and ReadJZData so reading for this screen stops on close. LoadData
     ''' turns both back on, so keep the two places paired.
     ''' </summary>
-    Private Sub Frm_Calibrate_MultiSet_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub Frm_Calibrate_VoltCurrent_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Timer1.Enabled = False
         ComCmd.ReadJZData = False
     End Sub
 
-    Private Sub Frm_Calibrate_MultiSet_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_Calibrate_VoltCurrent_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LoadData()
         ' Exact, case-sensitive match, so any other model string keeps the AC groups visible. This
         ' runs after LoadData, so polling is already on for the DC model too.

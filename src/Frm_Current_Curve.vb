@@ -17,7 +17,7 @@ Public Class Frm_Current_Curve
             Button2.Text = "Cancel"
         End If
 
-        Initial_Caure()
+        Initial_Curve()
         CurrentPoint = -1
         Refurbish_display()
     End Sub
@@ -107,7 +107,7 @@ Public Class Frm_Current_Curve
         AxTChart1.Repaint()
     End Sub
 
-    Private Sub Initial_Caure()
+    Private Sub Initial_Curve()
         ReDim Current1_Curve(1, 1)
         ReDim Current2_Curve(1, 1)
 
