@@ -310,35 +310,35 @@ Err_Handle:
                             Case 0, JianKongAddr, 1000
                                 IndataOffset = 0
                             Case 1100
-                                IndataOffset = 26
+                                IndataOffset = HGM7200_PY1
                             Case 1200
-                                IndataOffset = 39
+                                IndataOffset = HGM7200_PY2
                             Case 1300
-                                IndataOffset = 77
+                                IndataOffset = HGM7200_PY3
                             Case 1400
-                                IndataOffset = 116
+                                IndataOffset = HGM7200_PY4
                             Case 1500
-                                IndataOffset = 135
+                                IndataOffset = HGM7200_PY5
                             Case 1600
-                                IndataOffset = 142
+                                IndataOffset = HGM7200_PY6
                             Case 1700
-                                IndataOffset = 152
+                                IndataOffset = HGM7200_PY7
                             Case 1900
-                                IndataOffset = 259
+                                IndataOffset = HGM7200_PY8
                             Case 2000
-                                IndataOffset = 353
+                                IndataOffset = HGM7200_PY9
                             Case 2500
-                                IndataOffset = 580
+                                IndataOffset = HGM7200_PY10
                             Case 3000
-                                IndataOffset = 760
+                                IndataOffset = HGM7200_PY11
                             Case 4000
-                                IndataOffset = 846
+                                IndataOffset = HGM7200_PY12
                             Case 4100
-                                IndataOffset = 856
+                                IndataOffset = HGM7200_PY13
                             Case 4200  '8384
-                                IndataOffset = 866
+                                IndataOffset = HGM7200_PY14
                             Case OtherConfig_Addr
-                                IndataOffset = 876
+                                IndataOffset = HGM7200_PY15
                         End Select
                     End If
                     For i = 0 To RxdNum - 1 Step 2

@@ -104,19 +104,19 @@ Partial Public Class FrmMain
                     ' These addresses start a label. Each label takes 10 addresses (9 here plus 1
                     ' below), e.g. 585, 600, 615 are 15 apart.
                     Select Case Addr
-                        Case 386 'gfline paraset
+                        Case HGM7200_Config_Sensor.传感器1字符串 'gfline paraset
                             Config_string.传感器1字符串 = ValTotal
                             i = 9
-                        Case 437
+                        Case HGM7200_Config_Sensor.传感器2字符串
                             Config_string.传感器2字符串 = ValTotal
                             i = 9
-                        Case 480
+                        Case HGM7200_Config_Sensor.传感器3字符串
                             Config_string.传感器3字符串 = ValTotal
                             i = 9
-                        Case 527
+                        Case HGM7200_Config_Sensor.传感器4字符串
                             Config_string.传感器4字符串 = ValTotal
                             i = 9
-                        Case 570
+                        Case HGM7200_Config_Sensor.传感器5字符串
                             Config_string.传感器5字符串 = ValTotal
                             i = 9
                         Case 585

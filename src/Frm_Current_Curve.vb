@@ -125,15 +125,13 @@ Public Class Frm_Current_Curve
         Dim i As Byte
 
         ReDim DisCurve.Points(7)
-        Dim SensorNum1 As HGM7X00.Mod_ComProtocol.HGM7200_Config_Sensor
-        Dim SensorNum2 As HGM7X00.Mod_ComProtocol.HGM7200_Config_Sensor
-        SensorNum1 = [Enum].Parse(GetType(Mod_ComProtocol.OtherConfig), "曲线X1")
-        SensorNum2 = [Enum].Parse(GetType(Mod_ComProtocol.OtherConfig), "曲线Y1")
+        Dim SensorNum1 As OtherConfig = OtherConfig.曲线X1
+        Dim SensorNum2 As OtherConfig = OtherConfig.曲线Y1
 
         For i = 0 To 7
             ' Each curve uses eight consecutive registers starting at 876 plus the enum offset.
-            DisCurve.Points(i).X = IndataConfig(876 + SensorNum1 + i)
-            DisCurve.Points(i).Y = IndataConfig(876 + SensorNum2 + i)
+            DisCurve.Points(i).X = IndataConfig(HGM7200_PY15 + SensorNum1 + i)
+            DisCurve.Points(i).Y = IndataConfig(HGM7200_PY15 + SensorNum2 + i)
         Next i
 
         AxTChart1.Tools(1).asAnnotation.Text = "V"
@@ -157,18 +155,16 @@ Public Class Frm_Current_Curve
         '将曲线点写入到寄存器中
         Dim i As Byte
 
-        Dim SensorNum1 As HGM7X00.Mod_ComProtocol.HGM7200_Config_Sensor
-        Dim SensorNum2 As HGM7X00.Mod_ComProtocol.HGM7200_Config_Sensor
-        SensorNum1 = [Enum].Parse(GetType(Mod_ComProtocol.OtherConfig), "曲线X1")
-        SensorNum2 = [Enum].Parse(GetType(Mod_ComProtocol.OtherConfig), "曲线Y1")
+        Dim SensorNum1 As OtherConfig = OtherConfig.曲线X1
+        Dim SensorNum2 As OtherConfig = OtherConfig.曲线Y1
 
         For i = 0 To 7
-            IndataConfig(876 + SensorNum1 + i) = AxTChart1.Series(0).ValueLists(0)(i) * 10
+            IndataConfig(HGM7200_PY15 + SensorNum1 + i) = AxTChart1.Series(0).ValueLists(0)(i) * 10
             ' Negative Y values are written as 0.
             If (AxTChart1.Series(0).PointValue(i) < 0) Then
-                IndataConfig(876 + SensorNum2 + i) = 0
+                IndataConfig(HGM7200_PY15 + SensorNum2 + i) = 0
             Else
-                IndataConfig(876 + SensorNum2 + i) = AxTChart1.Series(0).PointValue(i) * 10
+                IndataConfig(HGM7200_PY15 + SensorNum2 + i) = AxTChart1.Series(0).PointValue(i) * 10
             End If
         Next i
 

@@ -123,15 +123,15 @@ Module HGM7200MainF
         ' reported as characters missing from the module font.
         ByteNum = ""
         WriteZiKu(Config_string.传感器1字符串, True)
-        string_Conversion_A(Config_string.传感器1字符串, 386)
+        string_Conversion_A(Config_string.传感器1字符串, HGM7200_Config_Sensor.传感器1字符串)
         WriteZiKu(Config_string.传感器2字符串, True)
-        string_Conversion_A(Config_string.传感器2字符串, 437)
+        string_Conversion_A(Config_string.传感器2字符串, HGM7200_Config_Sensor.传感器2字符串)
         WriteZiKu(Config_string.传感器3字符串, True)
-        string_Conversion_A(Config_string.传感器3字符串, 480)
+        string_Conversion_A(Config_string.传感器3字符串, HGM7200_Config_Sensor.传感器3字符串)
         WriteZiKu(Config_string.传感器4字符串, True)
-        string_Conversion_A(Config_string.传感器4字符串, 527)
+        string_Conversion_A(Config_string.传感器4字符串, HGM7200_Config_Sensor.传感器4字符串)
         WriteZiKu(Config_string.传感器5字符串, True)
-        string_Conversion_A(Config_string.传感器5字符串, 570)
+        string_Conversion_A(Config_string.传感器5字符串, HGM7200_Config_Sensor.传感器5字符串)
         WriteZiKu(Config_string.开关量输入口1显示字符串, True)
         string_Conversion_A(Config_string.开关量输入口1显示字符串, 585)
         WriteZiKu(Config_string.开关量输入口2显示字符串, True)
@@ -234,11 +234,11 @@ Module HGM7200MainF
     ''' These offsets must stay the same as in Config_string_Conversion_A.
     ''' </summary>
     Sub Config_string_Conversion_B()
-        Config_string.传感器1字符串 = string_Conversion_B(386)
-        Config_string.传感器2字符串 = string_Conversion_B(437)
-        Config_string.传感器3字符串 = string_Conversion_B(480)
-        Config_string.传感器4字符串 = string_Conversion_B(527)
-        Config_string.传感器5字符串 = string_Conversion_B(570)
+        Config_string.传感器1字符串 = string_Conversion_B(HGM7200_Config_Sensor.传感器1字符串)
+        Config_string.传感器2字符串 = string_Conversion_B(HGM7200_Config_Sensor.传感器2字符串)
+        Config_string.传感器3字符串 = string_Conversion_B(HGM7200_Config_Sensor.传感器3字符串)
+        Config_string.传感器4字符串 = string_Conversion_B(HGM7200_Config_Sensor.传感器4字符串)
+        Config_string.传感器5字符串 = string_Conversion_B(HGM7200_Config_Sensor.传感器5字符串)
         Config_string.开关量输入口1显示字符串 = string_Conversion_B(585)
         Config_string.开关量输入口2显示字符串 = string_Conversion_B(600)
         Config_string.开关量输入口3显示字符串 = string_Conversion_B(615)
@@ -286,30 +286,30 @@ Module HGM7200MainF
         If Com_Hold Then Exit Function
         For k = &H0 To IndataConfig.GetLongLength(0) - 1
             If (ModConfig(k) <> IndataConfig(k) And CancelFlag <> 0) Then   '数值和开关量写入
-                If k < &H1A Then C_Addr = 1000 + k
-                If k >= &H1A And k < &H27 Then C_Addr = 1100 + k - &H1A
-                If k >= &H27 And k < &H4D Then C_Addr = 1200 + k - &H27
-                If k >= &H4D And k < &H74 Then C_Addr = 1300 + k - &H4D '油压温度PT100设置
-                If k >= &H74 And k < &H87 Then C_Addr = 1400 + k - &H74 '充电机
-                If k >= &H87 And k < &H8E Then C_Addr = 1500 + k - &H87
-                If k >= &H8E And k < &H98 Then C_Addr = 1600 + k - &H8E
-                If k >= &H98 And k < &H103 Then C_Addr = 1700 + k - &H98
-                If k >= &H103 And k < &H161 Then
-                    C_Addr = 1900 + k - &H103
+                If k < HGM7200_PY1 Then C_Addr = 1000 + k
+                If k >= HGM7200_PY1 And k < HGM7200_PY2 Then C_Addr = 1100 + k - HGM7200_PY1
+                If k >= HGM7200_PY2 And k < HGM7200_PY3 Then C_Addr = 1200 + k - HGM7200_PY2
+                If k >= HGM7200_PY3 And k < HGM7200_PY4 Then C_Addr = 1300 + k - HGM7200_PY3 '油压温度PT100设置
+                If k >= HGM7200_PY4 And k < HGM7200_PY5 Then C_Addr = 1400 + k - HGM7200_PY4 '充电机
+                If k >= HGM7200_PY5 And k < HGM7200_PY6 Then C_Addr = 1500 + k - HGM7200_PY5
+                If k >= HGM7200_PY6 And k < HGM7200_PY7 Then C_Addr = 1600 + k - HGM7200_PY6
+                If k >= HGM7200_PY7 And k < HGM7200_PY8 Then C_Addr = 1700 + k - HGM7200_PY7
+                If k >= HGM7200_PY8 And k < HGM7200_PY9 Then
+                    C_Addr = 1900 + k - HGM7200_PY8
                     ' All three statements belong to the If. When RealTimeData(171) is below 24,
                     ' the first changed word at &H115 or above moves k to &H160, and the loop goes
                     ' on from &H161.
                     If RealTimeData(171) < 24 And k >= &H115 Then k = &H160 : Continue For '不写入大于7100的参数
                 End If
-                If k >= &H161 And k < &H244 Then C_Addr = 2000 + k - &H161 '小排序
-                If k >= &H244 And k < &H2AD Then C_Addr = 2500 + k - &H244
+                If k >= HGM7200_PY9 And k < HGM7200_PY10 Then C_Addr = 2000 + k - HGM7200_PY9 '小排序
+                If k >= HGM7200_PY10 And k < &H2AD Then C_Addr = 2500 + k - HGM7200_PY10
                 ' Indexes from &H2AD up to &H2F8 are never sent.
-                If k < &H2F8 And k >= &H2AD Then Continue For
-                If k >= &H2F8 And k < &H34E Then C_Addr = 3000 + k - &H2F8
-                If k >= &H34E And k < &H358 Then C_Addr = 4000 + k - &H34E
-                If k >= &H358 And k < &H362 Then C_Addr = 4100 + k - &H358
-                If k >= &H362 And k < &H36C Then C_Addr = 4200 + k - &H362
-                If k >= &H36C AndAlso (k >= &H36C And k < &H385) Then C_Addr = OtherConfig_Addr + k - &H36C
+                If k < HGM7200_PY11 And k >= &H2AD Then Continue For
+                If k >= HGM7200_PY11 And k < HGM7200_PY12 Then C_Addr = 3000 + k - HGM7200_PY11
+                If k >= HGM7200_PY12 And k < HGM7200_PY13 Then C_Addr = 4000 + k - HGM7200_PY12
+                If k >= HGM7200_PY13 And k < HGM7200_PY14 Then C_Addr = 4100 + k - HGM7200_PY13
+                If k >= HGM7200_PY14 And k < HGM7200_PY15 Then C_Addr = 4200 + k - HGM7200_PY14
+                If k >= HGM7200_PY15 And k < HGM7200_PY16 Then C_Addr = OtherConfig_Addr + k - HGM7200_PY15
                 If Not i Then
                     If Not ReadWriteData(0, 6, C_Addr, IndataConfig(k), 0) Then  '写一个二进制字
                         If MsgBox(Info(info_Text.写入数据失败), MsgBoxStyle.Exclamation + MsgBoxStyle.RetryCancel) = MsgBoxResult.Retry Then

@@ -34,8 +34,8 @@ Module Initial_Value
         Next
         Dim X() As UShort = {40, 200, 300, 400, 500, 600, 700, 800}
         For i As Integer = 0 To 7
-            InitConfig(876 + OtherConfig.曲线X1 + i) = X(i)
-            InitConfig(876 + OtherConfig.曲线Y1 + i) = IIf(i = 0, 0, 1000)
+            InitConfig(HGM7200_PY15 + OtherConfig.曲线X1 + i) = X(i)
+            InitConfig(HGM7200_PY15 + OtherConfig.曲线Y1 + i) = IIf(i = 0, 0, 1000)
         Next
     End Sub
 
