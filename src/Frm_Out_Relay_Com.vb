@@ -143,15 +143,15 @@ Public Class Frm_Out_Relay_Com
                     ' input 1, position 2 is OR input 2, position 3 is the AND input. Each counter
                     ' rises once per group, so for the 3-4 page ComboBox33-35 use set 3 and
                     ' ComboBox36-38 use set 4.
-                    Cur_S.SelectedIndex = Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Av & "或输出1有效类型")))
+                    Cur_S.SelectedIndex = Define.IndataConfig(HGM7200_PY11 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Av & "或输出1有效类型")))
                 End If
                 If i Mod 3 = 2 Then
                     PoinS_Input += 1
-                    Cur_S.SelectedIndex = Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Input & "或输出2有效类型")))
+                    Cur_S.SelectedIndex = Define.IndataConfig(HGM7200_PY11 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Input & "或输出2有效类型")))
                 End If
                 If i Mod 3 = 0 Then
                     PoinS_Output += 1
-                    Cur_S.SelectedIndex = Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Output & "与输出有效类型")))
+                    Cur_S.SelectedIndex = Define.IndataConfig(HGM7200_PY11 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Output & "与输出有效类型")))
                 End If
             Next
             ' The first loop advanced the counters, so they are reset to the page's start before
@@ -176,15 +176,15 @@ Public Class Frm_Out_Relay_Com
                 i += 1
                 If i Mod 3 = 1 Then
                     PoinS_Av += 1
-                    Cur_S.SelectedIndex = Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Av & "或输出1内容")))
+                    Cur_S.SelectedIndex = Define.IndataConfig(HGM7200_PY11 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Av & "或输出1内容")))
                 End If
                 If i Mod 3 = 2 Then
                     PoinS_Input += 1
-                    Cur_S.SelectedIndex = Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Input & "或输出2内容")))
+                    Cur_S.SelectedIndex = Define.IndataConfig(HGM7200_PY11 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Input & "或输出2内容")))
                 End If
                 If i Mod 3 = 0 Then
                     PoinS_Output += 1
-                    Cur_S.SelectedIndex = Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Output & "与输出内容")))
+                    Cur_S.SelectedIndex = Define.IndataConfig(HGM7200_PY11 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Output & "与输出内容")))
                 End If
             Next
         Catch ex As Exception
@@ -225,15 +225,15 @@ Public Class Frm_Out_Relay_Com
             If i Mod 3 = 1 Then
                 PoinS_Av += 1
                 ' An unselected combo (SelectedIndex -1, after a failed read) keeps the stored value.
-                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Av & "或输出1有效类型"))) = Cur_S.SelectedIndex
+                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(HGM7200_PY11 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Av & "或输出1有效类型"))) = Cur_S.SelectedIndex
             End If
             If i Mod 3 = 2 Then
                 PoinS_Input += 1
-                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Input & "或输出2有效类型"))) = Cur_S.SelectedIndex
+                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(HGM7200_PY11 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Input & "或输出2有效类型"))) = Cur_S.SelectedIndex
             End If
             If i Mod 3 = 0 Then
                 PoinS_Output += 1
-                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Output & "与输出有效类型"))) = Cur_S.SelectedIndex
+                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(HGM7200_PY11 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Output & "与输出有效类型"))) = Cur_S.SelectedIndex
             End If
         Next
 
@@ -259,15 +259,15 @@ Public Class Frm_Out_Relay_Com
             i += 1
             If i Mod 3 = 1 Then
                 PoinS_Av += 1
-                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Av & "或输出1内容"))) = Cur_S.SelectedIndex
+                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(HGM7200_PY11 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Av & "或输出1内容"))) = Cur_S.SelectedIndex
             End If
             If i Mod 3 = 2 Then
                 PoinS_Input += 1
-                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Input & "或输出2内容"))) = Cur_S.SelectedIndex
+                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(HGM7200_PY11 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Input & "或输出2内容"))) = Cur_S.SelectedIndex
             End If
             If i Mod 3 = 0 Then
                 PoinS_Output += 1
-                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(760 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Output & "与输出内容"))) = Cur_S.SelectedIndex
+                If Cur_S.SelectedIndex >= 0 Then Define.IndataConfig(HGM7200_PY11 + CInt([Enum].Parse(GetType(HGM7200_Config_Output), "自定义组合输出配置内容" & PoinS_Output & "与输出内容"))) = Cur_S.SelectedIndex
             End If
         Next
     End Sub
