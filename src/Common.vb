@@ -562,9 +562,9 @@ Com_Exit:
     Public Function Info(ByVal inftxt As info_Text) As String
         ' InitValue(1) is 0 for Chinese; any other value selects the English table.
         If CType(InitValue(1), Double) = 0 Then
-            Return info_Text_C(CType(inftxt, Byte))
+            Return info_Text_C(inftxt)
         Else
-            Return info_Text_E(CType(inftxt, Byte))
+            Return info_Text_E(inftxt)
         End If
     End Function
     ''' <summary>
@@ -1237,7 +1237,7 @@ Com_Exit:
     Private Sub ClearFlgMenu(ByVal TSMenu As Object)
         Dim TSMenuItem As ToolStripMenuItem
         If TypeOf TSMenu Is ToolStripMenuItem Then TSMenu.Checked = False
-        For Each TSMenuItem In CType(TSMenu.DropDownItems, System.Object)
+        For Each TSMenuItem In TSMenu.DropDownItems
             ClearFlgMenu(TSMenuItem)
         Next
 

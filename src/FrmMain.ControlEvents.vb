@@ -54,8 +54,6 @@ Partial Public Class FrmMain
             MsgBox(Info(info_Text.是否打开此应用程序))
             Close()
         End If
-        Str = Nothing
-        mylen = Nothing
         Dim i As Integer
         ToolStripTextBox3.BeginUpdate()
         ' Addresses 1 to 254, the same range TextChanged accepts.

@@ -468,12 +468,10 @@ Partial Public Class FrmMain
         End If
     End Sub
     Public Function GetPage(ByVal WebUrl As String) As String
-        Dim strWebUrl As String
-        strWebUrl = WebUrl
         Dim REQ As System.Net.HttpWebRequest
         Dim RES As System.Net.HttpWebResponse
         Dim uri As System.Uri
-        uri = New System.Uri(strWebUrl)
+        uri = New System.Uri(WebUrl)
         Dim pattern As String = "soft/shuomingshu/HGM7X00(.*?).rar" & Chr(34)
         Dim s1 As String = "soft/shuomingshu/HGM7X00"
         Dim regOK As New Regex(pattern, RegexOptions.Multiline)
@@ -512,7 +510,7 @@ Partial Public Class FrmMain
         If MsgBox(Info(ParaSet.info_Text.新建), MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Info(ParaSet.info_Text.警告)) = MsgBoxResult.Ok Then
             fr.Close()
             Menu = DirectCast(sender, ToolStripMenuItem)
-            str = Menu.Name.ToString.Substring(0, 7)
+            str = Menu.Name.Substring(0, 7)
             InitValue(0) = str
             '参数初始化
             IndataConfig_Init()
@@ -538,7 +536,7 @@ Partial Public Class FrmMain
         If MsgBox(Info(ParaSet.info_Text.新建), MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Info(ParaSet.info_Text.警告)) = MsgBoxResult.Ok Then
             fr.Close()
             Menu = DirectCast(sender, ToolStripMenuItem)
-            str = Menu.Name.ToString.Substring(0, 7)
+            str = Menu.Name.Substring(0, 7)
             InitValue(0) = str
             '参数初始化
             IndataConfig_Init()

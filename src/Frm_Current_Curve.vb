@@ -99,7 +99,6 @@ Public Class Frm_Current_Curve
 
             AxTChart1.Repaint()
         End If
-        aSeries = Nothing
     End Sub
     Private Sub AxTChart1_OnMouseUp(ByVal sender As Object, ByVal e As AxTeeChart.ITChartEvents_OnMouseUpEvent) Handles AxTChart1.OnMouseUp
         ' Clearing the selection ends the drag, so later mouse moves do not move any point.

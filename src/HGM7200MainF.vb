@@ -176,7 +176,7 @@ Module HGM7200MainF
         Dim Num As Byte = 0
         Dim E2 As UShort = 0
         Dim E1 As UShort = 0
-        Dim Temp As String, T_Value As String
+        Dim T_Value As String
         Dim E3 As UShort = 0
         T_Value = ""
         For Num = 0 To 9
@@ -225,8 +225,7 @@ Module HGM7200MainF
         Next
         ' Removes the padding spaces written by string_Conversion_A, along with any spaces typed
         ' at either end.
-        Temp = Trim(T_Value)
-        string_Conversion_B = Temp
+        string_Conversion_B = Trim(T_Value)
     End Function
 
 
