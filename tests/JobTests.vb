@@ -1,5 +1,5 @@
-' One test for each job in JOBS.md, driven through the program's own menus, tree and pages against
-' the device stand-in that tests/run.sh starts (USB on loopback, serial on /dev/ttyUSB0).
+' One test for each job a user does with the program, driven through its own menus, tree and pages
+' against the device stand-in that tests/run.sh starts (USB on loopback, serial on /dev/ttyUSB0).
 Imports System.IO
 
 <Collection("Program")>
