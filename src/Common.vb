@@ -850,24 +850,24 @@ Com_Exit:
         ' An even Num takes the high byte of register InDataStart + Num \ 2 and an odd Num the low
         ' byte. For &H4142, Num 0 gives &H41 and Num 1 gives &H42.
         If (Num Mod 2) = 0 Then
-            Return InDataConfig(InDataStart + (Num \ 2)) >> 8
+            Return IndataConfig(InDataStart + (Num \ 2)) >> 8
         Else
-            Return InDataConfig(InDataStart + (Num \ 2)) And &HFF
+            Return IndataConfig(InDataStart + (Num \ 2)) And &HFF
         End If
     End Function
     Public Function ByteDataG(ByVal InDataStart As HGM7200_Config_GSM, ByVal Num As Byte) As Byte
         ' Low byte first: for &H4142, Num 0 gives &H42.
         If (Num Mod 2) = 0 Then
-            Return InDataConfig(InDataStart + (Num \ 2)) And &HFF
+            Return IndataConfig(InDataStart + (Num \ 2)) And &HFF
         Else
-            Return InDataConfig(InDataStart + (Num \ 2)) >> 8
+            Return IndataConfig(InDataStart + (Num \ 2)) >> 8
         End If
     End Function
     Public Function ByteDataN(ByVal InDataStart As HGM7200_Config_Sensor, ByVal Num As Byte) As Byte
         If (Num Mod 2) = 0 Then
-            Return InDataConfig(InDataStart + (Num \ 2)) >> 8
+            Return IndataConfig(InDataStart + (Num \ 2)) >> 8
         Else
-            Return InDataConfig(InDataStart + (Num \ 2)) And &HFF
+            Return IndataConfig(InDataStart + (Num \ 2)) And &HFF
         End If
     End Function
     ''' <summary>
