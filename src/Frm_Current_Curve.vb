@@ -124,13 +124,11 @@ Public Class Frm_Current_Curve
         Dim i As Byte
 
         ReDim DisCurve.Points(7)
-        Dim SensorNum1 As OtherConfig = OtherConfig.曲线X1
-        Dim SensorNum2 As OtherConfig = OtherConfig.曲线Y1
 
         For i = 0 To 7
             ' Each curve uses eight consecutive registers starting at 876 plus the enum offset.
-            DisCurve.Points(i).X = IndataConfig(HGM7200_PY15 + SensorNum1 + i)
-            DisCurve.Points(i).Y = IndataConfig(HGM7200_PY15 + SensorNum2 + i)
+            DisCurve.Points(i).X = IndataConfig(HGM7200_PY15 + OtherConfig.曲线X1 + i)
+            DisCurve.Points(i).Y = IndataConfig(HGM7200_PY15 + OtherConfig.曲线Y1 + i)
         Next i
 
         AxTChart1.Tools(1).asAnnotation.Text = "V"
@@ -154,16 +152,13 @@ Public Class Frm_Current_Curve
         '将曲线点写入到寄存器中
         Dim i As Byte
 
-        Dim SensorNum1 As OtherConfig = OtherConfig.曲线X1
-        Dim SensorNum2 As OtherConfig = OtherConfig.曲线Y1
-
         For i = 0 To 7
-            IndataConfig(HGM7200_PY15 + SensorNum1 + i) = AxTChart1.Series(0).ValueLists(0)(i) * 10
+            IndataConfig(HGM7200_PY15 + OtherConfig.曲线X1 + i) = AxTChart1.Series(0).ValueLists(0)(i) * 10
             ' Negative Y values are written as 0.
             If (AxTChart1.Series(0).PointValue(i) < 0) Then
-                IndataConfig(HGM7200_PY15 + SensorNum2 + i) = 0
+                IndataConfig(HGM7200_PY15 + OtherConfig.曲线Y1 + i) = 0
             Else
-                IndataConfig(HGM7200_PY15 + SensorNum2 + i) = AxTChart1.Series(0).PointValue(i) * 10
+                IndataConfig(HGM7200_PY15 + OtherConfig.曲线Y1 + i) = AxTChart1.Series(0).PointValue(i) * 10
             End If
         Next i
 
